@@ -1,0 +1,55 @@
+Partial Class frmMainUpdate
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents FrEmpFil As System.Windows.Forms.GroupBox
+    Friend WithEvents OptVenGrp As System.Windows.Forms.RadioButton
+    Friend WithEvents OptEmpGrp As System.Windows.Forms.RadioButton
+    Friend WithEvents OptEmployee As System.Windows.Forms.RadioButton
+    Friend WithEvents OptVendor As System.Windows.Forms.RadioButton
+    Friend WithEvents OptBothEmpVen As System.Windows.Forms.RadioButton
+    Friend WithEvents ChkEmpVen As System.Windows.Forms.CheckBox
+    Friend WithEvents lblempven As System.Windows.Forms.Label
+    Friend WithEvents UltraTabPageControl2 As Infragistics.Win.UltraWinTabControl.UltraTabPageControl
+    Friend WithEvents chkMemoEC As System.Windows.Forms.CheckBox
+    Friend WithEvents Label40 As System.Windows.Forms.Label
+    Friend WithEvents txtCurMulExp As System.Windows.Forms.TextBox
+    Friend WithEvents FrEC3 As System.Windows.Forms.GroupBox
+    Friend WithEvents Label36 As System.Windows.Forms.Label
+    Friend WithEvents Label37 As System.Windows.Forms.Label
+    Friend WithEvents cmbexpenseGrp2 As Infragistics.Win.UltraWinGrid.UltraCombo
+    Friend WithEvents cmbexpenseGrp1 As Infragistics.Win.UltraWinGrid.UltraCombo
+    Friend WithEvents OptFromExpenseGrp As System.Windows.Forms.RadioButton
+    Friend WithEvents OptAllExpenseGrp As System.Windows.Forms.RadioButton
+    Friend WithEvents GroupBox2 As System.Windows.Forms.GroupBox
+    Friend WithEvents optExpenseGrp As System.Windows.Forms.RadioButton
+    Friend WithEvents optExpense As System.Windows.Forms.RadioButton
+    Friend WithEvents FrEC2 As System.Windows.Forms.GroupBox
+    Friend WithEvents OptExpenseB As System.Windows.Forms.RadioButton
+    Friend WithEvents OptExpenseNB As System.Windows.Forms.RadioButton
+    Friend WithEvents OptExpenseBoth As System.Windows.Forms.RadioButton
+    Friend WithEvents FrEC1 As System.Windows.Forms.GroupBox
+    Friend WithEvents Label38 As System.Windows.Forms.Label
+    Friend WithEvents Label24 As System.Windows.Forms.Label
+    Friend WithEvents cmbexpense2 As Infragistics.Win.UltraWinGrid.UltraCombo
+    Friend WithEvents cmbexpense1 As Infragistics.Win.UltraWinGrid.UltraCombo
+    Friend WithEvents OptFromExpense As System.Windows.Forms.RadioButton
+    Friend WithEvents OptAllExpense As System.Windows.Forms.RadioButton
+    Friend WithEvents ChkExpense As System.Windows.Forms.CheckBox
+    Friend WithEvents LblExpense As System.Windows.Forms.Label
+    Friend WithEvents UltraTabPageControl3 As Infragistics.Win.UltraWinTabControl.UltraTabPageControl
+    Friend WithEvents chkMemoC As System.Windows.Forms.CheckBox
+    Friend WithEvents GroupBox5 As System.Windows.Forms.GroupBox
+    Friend WithEvents ChkClientContact As System.Windows.Forms.CheckBox
+    Friend WithEvents Frcl2 As System.Windows.Forms.GroupBox
+    Friend WithEvents Label10 As System.Windows.Forms.Label
+    Friend WithEvents cmbDateClient2 As System.Windows.Forms.DateTimePicker
+    Friend WithEvents cmbDateClient1 As System.Windows.Forms.DateTimePicker
+    Friend WithEvents OptFromDateCL As System.Windows.Forms.RadioButton
+    Friend WithEvents OptAllDateCL As System.Windows.Forms.RadioButton
+    Friend WithEvents Label6 As System.Windows.Forms.Label
+    Friend WithEvents Frcl3 As System.Windows.Forms.GroupBox
+    Friend WithEvents Label17 As System.Windows.Forms.Label
+    Friend WithEvents cmbstatecl2 As Infragistics.Win.UltraWinGrid.UltraCombo
+    Friend WithEvents cmbstatecl1 As Infragistics.Win.UltraWinGrid.UltraCombo
+    Friend WithEvents OptFromStateCL As System.Windows.Forms.RadioButton
+End Class
