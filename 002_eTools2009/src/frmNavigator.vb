@@ -350,7 +350,7 @@ Public Class frmNavigator
             IsLoaded_FrmNavigator = True
             ' This holds the executable's folder without a trailing backslash, e.g.
             ' "C:\Apps\eTools.exe" becomes "C:\Apps".
-            AppPath = Application.ExecutablePath.Substring(0, Application.ExecutablePath.LastIndexOf("\"))
+            AppPath = Application.ExecutablePath.Substring(0, Application.ExecutablePath.LastIndexOf(IO.Path.DirectorySeparatorChar))
             ' State "2" means maximized. Any other value, including the "0" written for a
             ' normal window, restores the saved Top and Left. A minimized window saves no
             ' state, so the last normal or maximized value stays.

@@ -89,7 +89,7 @@ Module mdlGMain
         gs_Version = FileVersionInfo.GetVersionInfo(System.Reflection.Assembly.GetExecutingAssembly.Location).FileVersion
         gs_Major = FileVersionInfo.GetVersionInfo(System.Reflection.Assembly.GetExecutingAssembly.Location).FileMajorPart
         gs_Minor = FileVersionInfo.GetVersionInfo(System.Reflection.Assembly.GetExecutingAssembly.Location).FileMinorPart
-        AppPath = System.Windows.Forms.Application.ExecutablePath.Substring(0, System.Windows.Forms.Application.ExecutablePath.LastIndexOf("\"))
+        AppPath = System.Windows.Forms.Application.ExecutablePath.Substring(0, System.Windows.Forms.Application.ExecutablePath.LastIndexOf(IO.Path.DirectorySeparatorChar))
         gsHelpFilePath = AppPath & "\eTools10.chm"
         gi_askforDatafile = False
         gs_SecurityOn = False
@@ -365,7 +365,7 @@ Module mdlGMain
 
                 Select Case filename
                     Case "REG"
-                        strValue = gf_GetfromReg("software\BRINOMEX\" & gs_BQKey, "DataBase")
+                        strValue = gf_GetfromReg("software\BRINOMEX\" & gs_BQKey, "Database")
                     Case Else
                         strValue = filename
                 End Select
