@@ -23,6 +23,7 @@ namespace ObsaNia.POP3
 
 		private string headers;
 		private string rowBuffer;
+		private bool _isMultipartDigest;
 
 		/// <summary>
 		/// Received row data
@@ -104,7 +105,7 @@ namespace ObsaNia.POP3
 		}
 		
 		/// <summary>
-		/// buffer is the server text after "+OK". The base constructor runs first, and _headerData
+		/// buffer is the server text after "+OK". The base constructor runs first, and sHeader
 		/// is read below after it.
 		/// </summary>
 		internal EmailMessage(string buffer, bool onlyHeader, long size) : base(buffer)
@@ -112,17 +113,17 @@ namespace ObsaNia.POP3
 			License.Evaluate();
 			this.rowBuffer = buffer;
 
-			this.headers = _headerData;
+			this.headers = sHeader;
 
-			from = Utils.ParseHeader("From", _headerData);
+			from = Utils.ParseHeader("From", sHeader);
 
-			_to = Utils.ParseHeader("To", _headerData);
-			_cc = Utils.ParseHeader("Cc", _headerData);
+			_to = Utils.ParseHeader("To", sHeader);
+			_cc = Utils.ParseHeader("Cc", sHeader);
 
-			replyTo = Utils.ParseHeader("Reply-To", _headerData);
-			subject = Utils.ParseHeader("Subject", _headerData);
+			replyTo = Utils.ParseHeader("Reply-To", sHeader);
+			subject = Utils.ParseHeader("Subject", sHeader);
 
-			date = Utils.GetValueOfHeader("Date: ", _headerData);
+			date = Utils.GetValueOfHeader("Date: ", sHeader);
 
 			// Formats are tried in order; "%d" accepts a one- or two-digit day and "zzzz" a
 			// numeric offset such as "+0100".
@@ -161,6 +162,7 @@ namespace ObsaNia.POP3
 
 					case "uuencode":
 						this._isMultipartDigest = true;
+						bHasAttachments = true;
 						this.ParseEmail(buffer, "");
 						this.body = Utils.GetTextMessage(buffer, "Uuencode", Charset);
 						break;
@@ -224,9 +226,10 @@ namespace ObsaNia.POP3
 			else // multipart message
 			{
 				this._isMultipartDigest = true;
+				bHasAttachments = true;
 				if(!onlyHeader)
 				{
-				this.ParseEmail(buffer, "--" + Utils.GetIdenticalValueOfHeader("boundary", _headerData));
+				this.ParseEmail(buffer, "--" + Utils.GetIdenticalValueOfHeader("boundary", sHeader));
 				this.body = Utils.GetTextMessage(buffer, ContentTransferEncoding, Charset);
 				}
 			}
@@ -242,7 +245,7 @@ namespace ObsaNia.POP3
 		/// <returns></returns>
 		public string GetCustomHeader(string CustomHeaderName)
 		{
-			return Utils.ParseHeader(CustomHeaderName, _headerData);
+			return Utils.ParseHeader(CustomHeaderName, sHeader);
 		}
 
 
@@ -253,7 +256,7 @@ namespace ObsaNia.POP3
 		/// <returns></returns>
 		public string[] GetCustomHeaderArr(string CustomHeaderName)
 		{
-			return Utils.GetValueOfHeaderArr(CustomHeaderName , _headerData); 
+			return Utils.GetValueOfHeaderArr(CustomHeaderName , sHeader); 
 		}
 
 		/// <summary>
@@ -299,7 +302,7 @@ namespace ObsaNia.POP3
 		{
 			// A leading "+OK" removes six characters, so the status line and its CRLF can go
 			// together; the "\r\n.\r\n" terminator is also stripped.
-			string ret = _headerData + body; 
+			string ret = sHeader + body; 
 			// correct row data
 			if(ret.EndsWith("\r\n.\r\n"))
 				ret = ret.Remove(ret.Length - 5, 5);

@@ -101,6 +101,11 @@ namespace ObsaNia.POP3
 						tmpBA.Add(Convert.ToByte(charr[j]));
 					}				
 				}
+				//Put back the line break taken by Split, unless the line ends in a soft break
+				if(i < lines.Length - 1 && !lines[i].EndsWith("=\r"))
+				{
+					tmpBA.Add(Convert.ToByte('\n'));
+				}
 			}
 
 			//Create a new array of bytes to return for output

@@ -526,6 +526,7 @@ namespace ObsaNia.POP3
 			string buffer;
 			StringBuilder sb = new StringBuilder();
 			int count = 0;
+			bool last;
 			do
 			{
 				buffer = sr.ReadLine();
@@ -534,10 +535,11 @@ namespace ObsaNia.POP3
 					// A null line means the connection ended before the terminating "." line.
 					throw new Exception("Response from server is negative");
 				}
-				// With ManualDotStuffing set, one leading "." is removed from every line except
-				// the terminator, so "..x" becomes ".x".
-				if(_manualDotStuffing)
-					if(buffer.StartsWith(".") && (buffer != "."))
+				last = (buffer == ".");
+				// Unless ManualDotStuffing is set, one leading "." is removed from every line
+				// except the terminator, so "..x" becomes ".x".
+				if(!_manualDotStuffing)
+					if(buffer.StartsWith(".") && !last)
 						buffer = buffer.Substring(1);
 				sb.Append(buffer);
 				sb.Append("\r\n");
@@ -546,7 +548,7 @@ namespace ObsaNia.POP3
 				{
 					count = 0;
 				}
-			}while(buffer != ".");
+			}while(!last);
 			return sb.ToString();
 		}
 		#endregion
