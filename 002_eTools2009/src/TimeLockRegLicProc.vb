@@ -34,7 +34,7 @@ Module TimeLockRegLicProc
             li_RetVal = gf_CheckLicensing(cnGlobal, gs_CoName, "ET09", "BillQuick eTools", "2009V100")
             li_Result = gf_CheckTimeLock(gs_CoName, "ET09", gs_ProdName, "2009V100")
         Else
-            gf_LicKeyCheck60 = 0
+            li_Result = gf_CheckTimeLock(gs_CoName, "ET09", gs_ProdName, "2009V100")
         End If
         Select Case li_Result
             Case 0
