@@ -1,0 +1,169 @@
+-- The program's database: every table and column that its SQL, readers and data adapters use.
+-- Runs on SQLite (the desktop database file) and MariaDB (the SQL Server database).
+-- Yes/No fields are SMALLINT holding -1 (true) or 0; GUID keys are CHAR(36); dates are DATETIME.
+
+CREATE TABLE Miscellaneous (VersionNum VARCHAR(10));
+INSERT INTO Miscellaneous (VersionNum) VALUES ('10.00');
+
+CREATE TABLE BQSTable (ParamName VARCHAR(50) NOT NULL PRIMARY KEY, ParamValue TEXT);
+
+CREATE TABLE Company (CoName VARCHAR(255));
+
+CREATE TABLE BQLicense (ProductCode VARCHAR(50) NOT NULL PRIMARY KEY, LicKey VARCHAR(255), NumofUsers INTEGER,
+  LastUpdated DATETIME);
+
+CREATE TABLE WebUsers (EmployeeID VARCHAR(15) NOT NULL, Misc1 VARCHAR(50) NULL, Misc2 VARCHAR(50) NULL);
+
+CREATE TABLE BQUsers (UserID CHAR(36) NOT NULL PRIMARY KEY, EmployeeID VARCHAR(50), LoginTime DATETIME,
+  Misc1 VARCHAR(50), Misc2 VARCHAR(255));
+
+CREATE TABLE SecurityTable (ModuleID INTEGER NOT NULL, EmployeeID VARCHAR(50) NOT NULL, Settings TEXT,
+  PRIMARY KEY (ModuleID, EmployeeID));
+
+CREATE TABLE CustomLabel (cTableName VARCHAR(50) NOT NULL, cFieldName VARCHAR(50) NOT NULL,
+  cFieldCaption VARCHAR(255), PRIMARY KEY (cTableName, cFieldName));
+
+CREATE TABLE Employee (EmployeeID VARCHAR(50) NOT NULL PRIMARY KEY, EmpSalt VARCHAR(50), EmpFName VARCHAR(255),
+  EmpMI VARCHAR(50), EmpLName VARCHAR(255), EmpStreet VARCHAR(255), EmpStreet2 VARCHAR(255), Status VARCHAR(50),
+  EmpCity VARCHAR(255), EmpState VARCHAR(50), EmpZip VARCHAR(50), EmpHPhone VARCHAR(50), EmpExtension VARCHAR(50),
+  EmpHFax VARCHAR(50), EmpEmail VARCHAR(255), EmpCostRate DOUBLE, EmpBillRate DOUBLE, EPFedTax DOUBLE,
+  IsSub SMALLINT, EmpReminderOnOff SMALLINT, EPSSec DOUBLE, EPMCare DOUBLE, EPFuta DOUBLE, EPPension DOUBLE,
+  EPDeferred DOUBLE, EmpAutoDeposit SMALLINT, BQUser SMALLINT, EmpLoadReminder SMALLINT, EmpJobStatus SMALLINT,
+  EmpCompTimeAvailable DOUBLE, StandardHours DOUBLE, SelectionFlag SMALLINT, QBLinkID VARCHAR(50),
+  AutoOTCheck SMALLINT, EmpNSS VARCHAR(50), StandardDayHours DOUBLE, EmpOTCostRate DOUBLE, EmpOTBillRate DOUBLE,
+  EmpCompany VARCHAR(255), EmpDepartment VARCHAR(255), EmpTitle VARCHAR(255), OverheadFactor DOUBLE, EmpMemo TEXT,
+  EmpDateHired DATETIME, EmpDateReleased DATETIME, EmpURL VARCHAR(255), EmpOther1 VARCHAR(255),
+  EmpOther2 VARCHAR(255), EmpContact VARCHAR(255), EPFedAllow DOUBLE, EPFedExtra DOUBLE, EmpRole INTEGER,
+  SubmitTo INTEGER, MobileNumber VARCHAR(50), EmpCountry VARCHAR(255), EmpManager VARCHAR(50));
+
+CREATE TABLE EmployeeGroup (EGID VARCHAR(50) NOT NULL PRIMARY KEY, EGName VARCHAR(255), IsVendorGroup SMALLINT,
+  IsInActive SMALLINT);
+
+CREATE TABLE EmployeeGroupDetail (EGDetailID CHAR(36) NOT NULL PRIMARY KEY, EmployeeID VARCHAR(50),
+  EGID VARCHAR(50), LastUpdated DATETIME);
+
+CREATE TABLE Client (ClientID VARCHAR(50) NOT NULL PRIMARY KEY, ClientCompany VARCHAR(255), ClientFedID VARCHAR(50),
+  ClientMainSalt VARCHAR(50), ClientLName VARCHAR(255), ClientFName VARCHAR(255), ClientMI VARCHAR(50),
+  ClientMainPhone VARCHAR(50), ClientMainExt VARCHAR(50), ClientMainFax VARCHAR(50), Status VARCHAR(50),
+  EmployeeID VARCHAR(50), ClientStreet VARCHAR(255), ClientStreet2 VARCHAR(255), ClientCity VARCHAR(255),
+  ClientState VARCHAR(50), ClientCountry VARCHAR(255), ClientZip VARCHAR(50), ClientPhone VARCHAR(50),
+  ClientFax VARCHAR(50), ClientEmail VARCHAR(255), MobileNumber VARCHAR(50), ClientURL VARCHAR(255),
+  ClientSince DATETIME, Joint_Invoice SMALLINT, Email_Invoice SMALLINT, LastUpdated DATETIME, QBLinkID VARCHAR(50),
+  TermID VARCHAR(50), CurrencyID VARCHAR(50), MainServiceTax DOUBLE, MainExpenseTax DOUBLE, NoTax SMALLINT,
+  ClientMemo TEXT, MessageOnInvoice TEXT, MSTNoItemTax SMALLINT, METNoItemTax SMALLINT);
+
+CREATE TABLE ClientContact (CliConID VARCHAR(50) NOT NULL PRIMARY KEY, ClientID VARCHAR(50),
+  CliConCompany VARCHAR(255), CliConSalt VARCHAR(50), CliConTitle VARCHAR(255), CliConLName VARCHAR(255),
+  CliConFName VARCHAR(255), CliConMI VARCHAR(50), CliConWPhone VARCHAR(50), CliConWFax VARCHAR(50),
+  CliConHPhone VARCHAR(50), CliConHFax VARCHAR(50), CliConExt VARCHAR(50), CliConMain SMALLINT,
+  CliConStreet VARCHAR(255), CliConStreet2 VARCHAR(255), CliConCity VARCHAR(255), CliConState VARCHAR(50),
+  CliConZip VARCHAR(50), CliConEmail VARCHAR(255), LastUpdated DATETIME, QBLinkID VARCHAR(50), CliConMemo TEXT);
+
+CREATE TABLE TermsTable (TermID VARCHAR(50) NOT NULL PRIMARY KEY, Name VARCHAR(255), GraceDays INTEGER);
+
+CREATE TABLE CurrencyMultiplier (CurrencyID VARCHAR(50) NOT NULL PRIMARY KEY, Country VARCHAR(255));
+
+CREATE TABLE AccountList (AccountID VARCHAR(50) NOT NULL PRIMARY KEY, AccountName VARCHAR(255),
+  AccountTypeID VARCHAR(50));
+
+CREATE TABLE AccountTypeList (AccountTypeID VARCHAR(50) NOT NULL PRIMARY KEY);
+
+CREATE TABLE Activity (ActivityID VARCHAR(50) NOT NULL PRIMARY KEY, ActivityCode VARCHAR(50),
+  ActivitySub VARCHAR(50), ActivityDescription VARCHAR(255), ActivityBillable SMALLINT, Tax1_Rate DOUBLE,
+  Tax2_Rate DOUBLE, Tax3_Rate DOUBLE, QBLinkID VARCHAR(50), AC_CostRate DOUBLE, AC_BillRate DOUBLE,
+  IsInActive SMALLINT, AC_MinHours DOUBLE, AC_Memo TEXT, IncomeAccountID VARCHAR(50), ExpenseAccountID VARCHAR(50),
+  OTBR DOUBLE, Other1 VARCHAR(255), Other2 VARCHAR(255), Other3 VARCHAR(255));
+
+CREATE TABLE ActivityGroup (AGID VARCHAR(50) NOT NULL PRIMARY KEY, AGDesc VARCHAR(255), IsInActive SMALLINT);
+
+CREATE TABLE ActivityGroupDetail (AGDetailID CHAR(36) NOT NULL PRIMARY KEY, ActivityID VARCHAR(50),
+  AGID VARCHAR(50));
+
+CREATE TABLE Expense (ExpID VARCHAR(50) NOT NULL PRIMARY KEY, ExpCode VARCHAR(50), ExpSub VARCHAR(50),
+  ExpDescription VARCHAR(255), ExpCost DOUBLE, ExpMarkup DOUBLE, ExpBillable SMALLINT, Tax1_Rate DOUBLE,
+  Tax2_Rate DOUBLE, Tax3_Rate DOUBLE, QBLinkID VARCHAR(50), Reimbursable SMALLINT, IsInActive SMALLINT,
+  Exp_Memo TEXT, ExpType INTEGER, IncomeAccountID VARCHAR(50), ExpenseAccountID VARCHAR(50), Other1 VARCHAR(255),
+  Other2 VARCHAR(255), Other3 VARCHAR(255));
+
+CREATE TABLE ExpenseGroup (XGID VARCHAR(50) NOT NULL PRIMARY KEY, XGName VARCHAR(255));
+
+CREATE TABLE ExpenseGroupDetail (XGDetailID CHAR(36) NOT NULL PRIMARY KEY, ExpID VARCHAR(50), XGID VARCHAR(50));
+
+CREATE TABLE Project (ProjectID VARCHAR(50) NOT NULL PRIMARY KEY, ParentProjectID VARCHAR(50),
+  ProjectCode VARCHAR(50), ProjectPhase VARCHAR(50), ProjectName VARCHAR(255), ProjectStreet VARCHAR(255),
+  ProjectStreet2 VARCHAR(255), ProjectCity VARCHAR(255), ProjectState VARCHAR(50), ProjectZip VARCHAR(50),
+  ClientID VARCHAR(50), EmployeeID VARCHAR(50), ProjectStatus VARCHAR(50), ProjectConType VARCHAR(50),
+  ProjectConAmt DOUBLE, ProjectStartDate DATETIME, ProjectIRateDays DOUBLE, MainServiceTax DOUBLE,
+  MainExpenseTax DOUBLE, Joint_Invoice SMALLINT, Email_Invoice SMALLINT, ACRateSwitch SMALLINT,
+  Use_ACfromBudgetOnly SMALLINT, Use_ECfromBudgetOnly SMALLINT, Use_EmpfromBudgetOnly SMALLINT,
+  SkipTEEVal SMALLINT, SkipELEval SMALLINT, PreventTEEL SMALLINT, StopatLimit SMALLINT,
+  ProjectRecurrExpFlag SMALLINT, ProjectIsPhase SMALLINT, FSID VARCHAR(50), QBLinkID VARCHAR(50),
+  FSExpID VARCHAR(50), BudgetID VARCHAR(50), AutoApproveTE SMALLINT, AutoApproveEL SMALLINT,
+  SendInvToContact SMALLINT, PercentComplete DOUBLE, TermID VARCHAR(50), CurrencyID VARCHAR(50),
+  ProjectMemo TEXT, ContractLaborAmount DOUBLE, ContractExpAmount DOUBLE, ProjectConSettlementPercent DOUBLE,
+  ProjectCountry VARCHAR(255), FSID2 VARCHAR(50), ProjectOther1 VARCHAR(255), ProjectOther2 VARCHAR(255),
+  ProjectOther3 VARCHAR(255), ProjectOther4 VARCHAR(255), ProjectOther5 VARCHAR(255), ProjectPONum VARCHAR(50),
+  DueDate DATETIME, ProjectBillSchedFreq VARCHAR(50), ProjectBillSchedRecurrAmt DOUBLE, DelayFSTriggerType DOUBLE,
+  DelayFSTriggerValue DOUBLE, MessageOnInvoice TEXT, UseProjectMemoOnInv SMALLINT, StopatCtrlHrs SMALLINT,
+  StopatCtrlExp SMALLINT, AlwaysInBR SMALLINT, NoTax SMALLINT, ProjectIRate DOUBLE, MSTNoItemTax SMALLINT,
+  METNoItemTax SMALLINT, ExpPartofContract SMALLINT, InvPrefix VARCHAR(50), InvNum VARCHAR(50),
+  InvPostFix VARCHAR(50), UseCustomInvNum SMALLINT, RetainagePercent DOUBLE, MaxRetainageAmt DOUBLE,
+  FixedFee DOUBLE, FixedFeePercentage DOUBLE);
+
+CREATE TABLE ProjectControl (ProjectControlID CHAR(36) NOT NULL PRIMARY KEY, ProjectID VARCHAR(50),
+  ControlType INTEGER, ControlID VARCHAR(50), Billable SMALLINT);
+
+CREATE TABLE EmployeeControl (EmployeeControlID CHAR(36) NOT NULL PRIMARY KEY, EmployeeID VARCHAR(50),
+  ControlType INTEGER, ControlID VARCHAR(50), Billable SMALLINT, LastUpdated DATETIME);
+
+CREATE TABLE EmployeeProjectData (LineID VARCHAR(50) NOT NULL PRIMARY KEY, EmployeeID VARCHAR(50),
+  ProjectID VARCHAR(50), ID VARCHAR(50), Units DOUBLE, IsExpense SMALLINT, IsItemGroup SMALLINT);
+
+CREATE TABLE FeeSchedule (FSID VARCHAR(50) NOT NULL PRIMARY KEY, FSName VARCHAR(255), Status VARCHAR(50),
+  QBLinkID VARCHAR(50));
+
+CREATE TABLE FeeScheduleDetail (FSCounter CHAR(36) NOT NULL PRIMARY KEY, FSID VARCHAR(50), ActivityID VARCHAR(50),
+  FSBillRate DOUBLE, FSOTMulti DOUBLE, EmployeeID VARCHAR(50), FSDirectMulti DOUBLE, EGID VARCHAR(50),
+  AGID VARCHAR(50), FSBRMarkup DOUBLE, FSCostRate DOUBLE, FSMinHours DOUBLE, QBLinkID VARCHAR(50));
+
+CREATE TABLE FeeScheduleExp (FSExpID VARCHAR(50) NOT NULL PRIMARY KEY, FSName VARCHAR(255), Status VARCHAR(50),
+  QBLinkID VARCHAR(50));
+
+CREATE TABLE FeeScheduleExpDetail (FSCounter CHAR(36) NOT NULL PRIMARY KEY, FSExpID VARCHAR(50), ExpID VARCHAR(50),
+  ExpCost DOUBLE, Amount DOUBLE, EmployeeID VARCHAR(50), FSExpMarkup DOUBLE, EGID VARCHAR(50), XGID VARCHAR(50),
+  Tax1_Rate DOUBLE, Tax2_Rate DOUBLE, Tax3_Rate DOUBLE, Reimbursable SMALLINT, QBLinkID VARCHAR(50));
+
+CREATE TABLE Budget (BudgetID VARCHAR(50) NOT NULL PRIMARY KEY, BudgetGroupDesc VARCHAR(255), FSID VARCHAR(50),
+  BudgetMiscAmt DOUBLE, EmployeeID VARCHAR(50), Status VARCHAR(50), QBLinkID VARCHAR(50), FSExpID VARCHAR(50),
+  IsEstimate SMALLINT);
+
+CREATE TABLE BudgetActivity (BAID CHAR(36) NOT NULL PRIMARY KEY, BudgetID VARCHAR(50), EmployeeID VARCHAR(50),
+  BADescription VARCHAR(255), BARate DOUBLE, BAHours DOUBLE, EGID VARCHAR(50), AGID VARCHAR(50),
+  ActivityID VARCHAR(50), QBLinkID VARCHAR(50), PercentComplete DOUBLE);
+
+CREATE TABLE BudgetExpense (BEID CHAR(36) NOT NULL PRIMARY KEY, BudgetID VARCHAR(50), ExpID VARCHAR(50),
+  BEDescription VARCHAR(255), BEAmt DOUBLE, BEUnits DOUBLE, BEMarkup DOUBLE, BETax1_Rate DOUBLE,
+  BETax2_Rate DOUBLE, BETax3_Rate DOUBLE, XGID VARCHAR(50), QBLinkID VARCHAR(50), EmployeeID VARCHAR(50),
+  EGID VARCHAR(50), PercentComplete DOUBLE);
+
+CREATE TABLE TimeEntry (TEID CHAR(36) NOT NULL PRIMARY KEY, EmployeeID VARCHAR(50), ProjectID VARCHAR(50),
+  ActivityID VARCHAR(50), TEHours DOUBLE, TEDescription VARCHAR(255), TEDate DATETIME, TEBill SMALLINT,
+  TEBillRate DOUBLE, TEBillStatus INTEGER, TEMemo TEXT, TransactionID VARCHAR(50), TECostRate DOUBLE,
+  TEXtraWork SMALLINT, TransNumOld VARCHAR(50), ProjectName VARCHAR(255), TEOT SMALLINT, TEMemoExists SMALLINT,
+  TEFlag1 SMALLINT, TEFlag2 SMALLINT, TEFlag3 SMALLINT, TEPosted SMALLINT, TETax1 DOUBLE, TETax2 DOUBLE,
+  TETax3 DOUBLE, TETaxFlag SMALLINT, aHours DOUBLE, isSub SMALLINT, StartTime DATETIME, StopTime DATETIME,
+  TECompTime DOUBLE, QBLinkID VARCHAR(50), ApprovedBy VARCHAR(50), ApprovalStatus INTEGER, WUD VARCHAR(50),
+  ShowMemoOnInvoice SMALLINT, ShowMemoOnJournal SMALLINT, LineNumber INTEGER, CreatedOn DATETIME,
+  Other1 VARCHAR(255), Other2 VARCHAR(255), Other3 VARCHAR(255), LastUpdated DATETIME, SBALinkID VARCHAR(50),
+  MYOBLinkID VARCHAR(50), PTLinkID VARCHAR(50), VendorBillID VARCHAR(50));
+
+CREATE TABLE ExpenseLog (ELID CHAR(36) NOT NULL PRIMARY KEY, EmployeeID VARCHAR(50), ProjectID VARCHAR(50),
+  ExpID VARCHAR(50), ELDescription VARCHAR(255), ELCost DOUBLE, ELMarkup DOUBLE, ELBillable SMALLINT,
+  ELChgAmt DOUBLE, ELUnits DOUBLE, ELTax1 DOUBLE, ELTax2 DOUBLE, ELTax3 DOUBLE, ELMemo TEXT, ELBilled SMALLINT,
+  ELDate DATETIME, TransactionID VARCHAR(50), TransNumOld VARCHAR(50), ELMemoFlag SMALLINT, ELPosted SMALLINT,
+  ELFlag1 SMALLINT, ELFlag2 SMALLINT, ELFlag3 SMALLINT, ELTaxFlag SMALLINT, Reimbursable SMALLINT, ELPaid SMALLINT,
+  isSub SMALLINT, QBLinkID VARCHAR(50), ApprovedBy VARCHAR(50), ApprovalStatus INTEGER, WUD VARCHAR(50),
+  ShowMemoOnInvoice SMALLINT, ShowMemoOnJournal SMALLINT, LineNumber INTEGER, CreatedOn DATETIME,
+  ELXtra VARCHAR(255), Other1 VARCHAR(255), Other2 VARCHAR(255), Other3 VARCHAR(255), LastUpdated DATETIME,
+  IsProduct SMALLINT, SBALinkID VARCHAR(50), MYOBLinkID VARCHAR(50), PTLinkID VARCHAR(50),
+  VendorBillID VARCHAR(50), ExpType INTEGER);
