@@ -53,7 +53,7 @@ Partial Class frmMailServerSettings
 	'Do not modify it using the code editor.
 	<System.Diagnostics.DebuggerStepThrough()> Private Sub InitializeComponent()
 		Me.components = New System.ComponentModel.Container
-		Dim resources As System.Resources.ComponentResourceManager = New System.Resources.ComponentResourceManager(GetType(frmMailServerSettings))
+		Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(frmMailServerSettings))
 		Me.grpSettings = New System.Windows.Forms.GroupBox
 		Me.Label19 = New System.Windows.Forms.Label
 		Me.cmbSendUsing = New System.Windows.Forms.ComboBox

@@ -32,16 +32,15 @@ Partial Public Class frmMainUpdate
 		End If
 		
 		' Time entries are offered only when that form is loaded, its Send button is enabled, its
-		' skip box is clear, and its To address matches this one. Its address is trimmed and
-		' upper-cased first, while this form's text is compared as typed.
+		' skip box is clear, and its To address matches this one, both trimmed and upper-cased.
 		If IsLoaded_frmMainTime Then
-			If frmMaintime.DefInstance.cmdSend.Enabled And frmMaintime.DefInstance.chkSkipEmail.CheckState = CheckState.Unchecked And frmMaintime.DefInstance.txt_To.Text.Trim.ToUpper = Me.txt_To.Text Then
+			If frmMaintime.DefInstance.cmdSend.Enabled And frmMaintime.DefInstance.chkSkipEmail.CheckState = CheckState.Unchecked And frmMaintime.DefInstance.txt_To.Text.Trim.ToUpper = Me.txt_To.Text.Trim.ToUpper Then
 				bTEExist = True
 			End If
 		End If
 		
 		If IsLoaded_frmMainExpense Then 
-			If frmMainExpense.DefInstance.cmdSend.Enabled And frmMainExpense.DefInstance.chkSkipEmail.CheckState = CheckState.Unchecked And frmMainExpense.DefInstance.txt_To.Text.Trim.ToUpper = Me.txt_To.Text Then
+			If frmMainExpense.DefInstance.cmdSend.Enabled And frmMainExpense.DefInstance.chkSkipEmail.CheckState = CheckState.Unchecked And frmMainExpense.DefInstance.txt_To.Text.Trim.ToUpper = Me.txt_To.Text.Trim.ToUpper Then
 				bExpExist = True
 			End If
 		End If

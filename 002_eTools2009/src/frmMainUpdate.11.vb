@@ -164,7 +164,7 @@ Partial Public Class frmMainUpdate
                 Frev1.Enabled = False
                 Frev2.Enabled = False
                 Frev3.Enabled = False
-                LblActivity.Text = "Selected Records ="
+                lblempven.Text = "Selected Records ="
                 cmdView.Enabled = False
                 ChkSecurity.Enabled = False
                 txtCurMulEmp.Enabled = False
@@ -414,7 +414,7 @@ Partial Public Class frmMainUpdate
         ' E100.
         If Not cmbemployee1.Text.Trim = "" And cmbemployee2.Text.Trim = "" Then
             cmbemployee2.Text = cmbemployee1.Text.Trim
-            OptAllEmployee.Checked = True
+            OptFromEmployee.Checked = True
         End If
     End Sub
 

@@ -367,7 +367,7 @@ Partial Public Class frmMainUpdate
                 Me.Frev1.Enabled = False
                 Me.Frev2.Enabled = False
                 Me.Frev3.Enabled = False
-                LblActivity.Text = "Selected Records ="
+                lblempven.Text = "Selected Records ="
                 cmdView.Enabled = False
                 ChkSecurity.Enabled = False
                 txtCurMulEmp.Enabled = False

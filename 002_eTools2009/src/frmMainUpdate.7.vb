@@ -80,6 +80,7 @@ Partial Public Class frmMainUpdate
             gf_SaveRegSetting(gs_BQKey, Me.Name & "\EmployeeVendor", "cmbemployeeGrp2", CStr(cmbemployeeGrp2.Text))
 			' .Date drops the time of day before MakeUSDATE formats the value. Whatever reads this
 			' back must expect the same format.
+			gf_SaveRegSetting(gs_BQKey, Me.Name & "\EmployeeVendor", "cmbDateEmployee1", CStr(MakeUSDATE(Me.cmbDateEmployee1.Value.Date)))
 			gf_SaveRegSetting(gs_BQKey, Me.Name & "\EmployeeVendor", "cmbDateEmployee2", CStr(MakeUSDATE(Me.cmbDateEmployee2.Value.Date)))
 			'Client
 			gf_SaveRegSetting(gs_BQKey, Me.Name & "\Client", "ChkClient", CStr(ChkClient.Checked))

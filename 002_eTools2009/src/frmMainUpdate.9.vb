@@ -325,7 +325,7 @@ Partial Public Class frmMainUpdate
     End Sub
     Private Sub cmbproject1_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmbproject1.Leave
         cmbproject1.Text = cmbproject1.Text.Replace("'", "")
-        If cmbproject1.Text.Trim <> "" Or cmbproject2.Text.Trim = "" Then
+        If cmbproject1.Text.Trim <> "" And cmbproject2.Text.Trim = "" Then
 
             cmbproject2.Text = cmbproject1.Text.Trim
 

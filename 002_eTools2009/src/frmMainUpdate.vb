@@ -4,16 +4,6 @@ Imports eTools2009.Utilities
 Partial Public Class frmMainUpdate
     Inherits System.Windows.Forms.Form
 
-    ''' <summary>
-    ''' These four flags start as False, because a Boolean field is zeroed when the form is created.
-    ''' Being Private, they can be set or read only by code in this class, across all of its partial
-    ''' parts.
-    ''' </summary>
-    Private isDirtyClient As Boolean
-    Private isDirtyProject As Boolean
-    Private isDirtyActivity As Boolean
-    Private isDirtyExpense As Boolean
-
 #Region "Windows Form Designer generated code "
 
     Friend WithEvents cmbproject2 As Infragistics.Win.UltraWinGrid.UltraCombo

@@ -260,6 +260,7 @@ Partial Public Class frmeToolsReceive
 
                             ' ADD 5 : MISSING BUDGET CODES
                             If MyDataArrayClient(X + 34).Trim <> "" Then
+                                gp_AddMissingBudget(gf_CleanString(MyDataArrayClient(X + 34)))
                             End If
 
                             ' ADD 3 : MISSING TERMs
@@ -705,6 +706,7 @@ CONTINUE_MODIFY:
 
                     ' ADD 5 : MISSING BUDGET CODES
                     If MyDataArrayClient(X + 34).Trim <> "" Then
+                        gp_AddMissingBudget(gf_CleanString(MyDataArrayClient(X + 34)))
                     End If
 
                     ' ADD 3 : MISSING TERMs

@@ -245,13 +245,13 @@ Partial Public Class frmeToolsReceive
             End If
 
             'Download Never 
-            If CBool(gf_GetRegSetting(gs_BQKey, "FrmStartup", "DOWNLOAD_NEVER", "")) Then
+            If CBool(gf_GetRegSetting(gs_BQKey, "FrmStartup", "DOWNLOAD_NEVER", "False")) Then
 
                 chkOnExit.Checked = False
                 chkOnStartup.Checked = False
                 ChkMinutes.Checked = False
 
-            ElseIf CBool(gf_GetRegSetting(gs_BQKey, "FrmStartup", "CHECK_EMAIL", "")) Then
+            ElseIf CBool(gf_GetRegSetting(gs_BQKey, "FrmStartup", "CHECK_EMAIL", "False")) Then
 
                 ' The comparison ignores case, so "True", "TRUE" and "true" all count. A missing
                 ' key reads as "False".

@@ -27,9 +27,9 @@ Partial Public Class frmeToolsReceive
             If WindowState = System.Windows.Forms.FormWindowState.Maximized Then
                 gf_SaveRegSetting(gs_BQKey, Name, "State", "2")
             End If
-            ' When location memory is off, both paths reset to the startup folder. The next open
-            ' then starts there, not at the last folder browsed.
-            If chkfollocation.CheckState = System.Windows.Forms.CheckState.Checked Then
+            ' Without the download folder, Load reopens the last folder browsed; with it, Load
+            ' starts in that folder and these keys keep the startup folder.
+            If chkfollocation.CheckState <> System.Windows.Forms.CheckState.Checked Then
                 gf_SaveRegSetting(gs_BQKey, Name, "Dir1", Dir1.Path)
                 gf_SaveRegSetting(gs_BQKey, Name, "File1", File1.Path)
             Else

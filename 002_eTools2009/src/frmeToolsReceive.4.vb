@@ -120,7 +120,7 @@ Partial Public Class frmeToolsReceive
                         ' expects. This drops the preview text before the first "Dupe" line.
                         If iCntReceivedItems > 1 Then
                             idx1 = InStr(txtPreview.Text, "Dupe", CompareMethod.Binary)
-                            idx1 = idx1 - 1
+                            If idx1 > 0 Then idx1 = idx1 - 1
                         End If
                         txtPreview.Text = txtPreview.Text.Substring(idx1) + (vbCrLf + ("Dupe " + (gs_TimeEntry_CusLabels(0) + (" Record Found at " + (CType(CInt(iCntReceivedItems), String) + "  --  Ignored!")))))
                         iCntReceivedItems = iCntReceivedItems + 1
@@ -153,7 +153,7 @@ Partial Public Class frmeToolsReceive
 
                                 If optTECopy.Checked Then
                                     'copy main data
-                                    fp_AddMissingEmpProjCli(aWork(iTemp + 3).Trim & "", aWork(iTemp + 38).Trim & "", aWork(iTemp + 2).Trim, "", "")
+                                    fp_AddMissingEmpProjCli(aWork(iTemp + 3).Trim & "", aWork(iTemp + 43).Trim & "", aWork(iTemp + 2).Trim, "", "")
                                 End If
 
                                 If optTEAskCopy.Checked Then
@@ -178,7 +178,7 @@ Partial Public Class frmeToolsReceive
 
                             Else
                                 'Save this Project value so that if the prj value is the same for the next time, then don't ask again.
-                                fp_AddMissingEmpProjCli("", aWork(iTemp + 38).Trim & "", aWork(iTemp + 2).Trim, "", "")
+                                fp_AddMissingEmpProjCli("", aWork(iTemp + 43).Trim & "", aWork(iTemp + 2).Trim, "", "")
                                 sNewSUPID = aWork(iTemp + 3).Trim & ""
 
                             End If

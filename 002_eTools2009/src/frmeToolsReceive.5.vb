@@ -72,6 +72,7 @@ Partial Public Class frmeToolsReceive
 			' The import runs on the UI thread, so the form is painted now; otherwise it may not
 			' appear before the long reads finish.
 			w_frmSendReceive.Refresh()
+			fp_BeginReceive()
 			'------------------------------------
 			
 			
@@ -217,6 +218,7 @@ Partial Public Class frmeToolsReceive
 			iConpos = InStr(gs_NetString, "<ACC/>")
 			If iConBegin > 0 Then
 				MyDataClient = Mid(gs_NetString, (iConBegin + 6), (iConpos - iConBegin - 6))
+				MyDataArrayClient = New String() {}
 				If (MyDataClient.Trim <> "") Then
 					MyDataArrayClient = Split(MyDataClient, Chr(9))
 					
@@ -237,6 +239,7 @@ Partial Public Class frmeToolsReceive
 			iECpos = InStr(gs_NetString, "<E/>")
 			If iECBegin > 0 Then
 				MyDataClient = Mid(gs_NetString, (iECBegin + 4), (iECpos - iECBegin - 4))
+				MyDataArrayClient = New String() {}
 				If (MyDataClient.Trim <> "") Then
 					MyDataArrayClient = Split(MyDataClient, Chr(9))
 					ETotal_Records = ((UBound(MyDataArrayClient) + 1) / 20)
@@ -293,6 +296,7 @@ Partial Public Class frmeToolsReceive
 			iCliEnd = InStr(gs_NetString, "<C/>")
 			If iCLIBegin > 0 Then
 				MyDataClient = Mid(gs_NetString, (iCLIBegin + 4), (iCliEnd - iCLIBegin - 4))
+				MyDataArrayClient = New String() {}
 				If (MyDataClient.Trim <> "") Then
 					MyDataArrayClient = Split(MyDataClient, Chr(9))
 					' Each client record spans 36 fields, and each contact record below spans 23.
@@ -342,6 +346,7 @@ Partial Public Class frmeToolsReceive
 			
 			If iSFSBegin > 0 Then
 				MyDataClient = Mid(gs_NetString, (iSFSBegin + 4), (iSFSend - iSFSBegin - 4))
+				MyDataArrayClient = New String() {}
 				If (MyDataClient.Trim <> "") Then
 					MyDataArrayClient = Split(MyDataClient, Chr(9))
 					' Fee schedule and expense fee schedule headers span 4 fields per record.
@@ -453,6 +458,7 @@ Partial Public Class frmeToolsReceive
 			iprcpos = InStr(gs_NetString, "<P/>")
 			If iprcBegin > 0 Then
 				MyDataClient = Mid(gs_NetString, (iprcBegin + 4), (iprcpos - iprcBegin - 4))
+				MyDataArrayClient = New String() {}
 				If (MyDataClient.Trim <> "") Then
 					MyDataArrayClient = Split(MyDataClient, Chr(9))
 					' Each project record spans 73 fields.
@@ -505,6 +511,7 @@ SkipProjectControl:
 			End If
 			If iEAIBegin > 0 Then
 				MyDataPC = Mid(gs_NetString, (iEAIBegin + 5), (iEAIpos - iEAIBegin - 5))
+				MyDataArrayPC = New String() {}
 				If (MyDataPC.Trim <> "") Then
 					MyDataArrayPC = Split(MyDataPC, Chr(9))
 					' Allocate items span 6 fields per record. The array and count shared with
@@ -562,6 +569,7 @@ SkipEmployeeControl:
 			End If
 			If iECAIBegin > 0 Then
 				MyDataEC = Mid(gs_NetString, (iECAIBegin + 6), (iECAIEnd - iECAIBegin - 6))
+				MyDataArrayEC = New String() {}
 				If (MyDataEC.Trim <> "") Then
 					MyDataArrayEC = Split(MyDataEC, Chr(9))
 					ECTotal_Records = ((UBound(MyDataArrayEC) + 1) / 6)

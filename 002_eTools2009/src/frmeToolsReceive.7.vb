@@ -61,7 +61,7 @@ Partial Public Class frmeToolsReceive
                         iPos = 0
                         If iRecordCount > 1 Then
                             iPos = InStr(txtPreview.Text, "Dupe")
-                            iPos = iPos - 1
+                            If iPos > 0 Then iPos = iPos - 1
                         End If
                         txtPreview.Text = txtPreview.Text.Substring(iPos) & vbCrLf & "Dupe " & gs_Employee_CusLabels(0) & "/" & gs_Vendor_CusLabels(0) & " Found at " & iRecordCount & "  --  Ignored!"
                         GoTo NextRecord
@@ -319,9 +319,9 @@ Partial Public Class frmeToolsReceive
 
                 End If
                 If MyDataArrayEV(lDataCount + 18).Trim <> "" Then
-                    If MyDataArrayEV(lDataCount + 18).Trim = 0 Then ' Add Employee if not existed
+                    If Not CBool(MyDataArrayEV(lDataCount + 18).Trim) Then ' Add Employee if not existed
                         gp_UpdateGroupTables(MyDataArrayEV(lDataCount).Trim, "Employee", "", False)
-                    ElseIf MyDataArrayEV(lDataCount + 18).Trim = -1 Then ' Add Vendor if not existed
+                    Else ' Add Vendor if not existed
                         gp_UpdateGroupTables(MyDataArrayEV(lDataCount).Trim, "Vendor", "", False)
                     End If
                 End If

@@ -214,7 +214,7 @@ Partial Public Class frmeToolsReceive
                                     ' start for Substring. This keeps the preview text from the
                                     ' first "Dupe" line onward.
                                     i_PrevPos = InStr(txtPreview.Text, "Dupe")
-                                    i_PrevPos = i_PrevPos - 1
+                                    If i_PrevPos > 0 Then i_PrevPos = i_PrevPos - 1
                                 End If
 
 
@@ -354,7 +354,7 @@ Partial Public Class frmeToolsReceive
                                     'Create Preview Message
                                     If iCount > 1 Then
                                         i_PrevPos = InStr(txtPreview.Text, "Dupe")
-                                        i_PrevPos = i_PrevPos - 1
+                                        If i_PrevPos > 0 Then i_PrevPos = i_PrevPos - 1
                                     End If
 
                                     txtPreview.Text = Me.txtPreview.Text.Substring(i_PrevPos) & vbCrLf & "Dupe " & gs_Project_CusLabels(0) & " Control Found at " & iCount & "  --  Ignored!"

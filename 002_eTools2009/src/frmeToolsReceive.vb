@@ -37,7 +37,8 @@ Partial Public Class frmeToolsReceive
 
     ''' <summary>
     ''' These DataSets are fields, not locals, so their contents last for the life of this form
-    ''' instance and stay until the field is reassigned. Each starts as Nothing.
+    ''' instance and stay until the field is reassigned. Sub New creates those the
+    ''' receive code uses; the others start as Nothing.
     ''' </summary>
     Dim dsTimeEntry As DataSet
     Dim dsActivity As DataSet

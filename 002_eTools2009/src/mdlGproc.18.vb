@@ -7,7 +7,7 @@ Imports System.Data.OleDb
 
 Partial Module mdlGproc
 
-    Public g_daTC As OleDbDataAdapter
+    Public g_daTC As New OleDbDataAdapter
 
     Public Structure [Global]
         Friend Connection As OleDbConnection

@@ -102,6 +102,7 @@ Partial Module mdlGproc
 
                 If iRecordCount <= 0 Then
                     MessageBox.Show("No records selected", "Information", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                    Output.Close() : Kill(strTempFileName)
                      Exit Sub
                 End If
                 ' The navigator stays hidden while exporting. Finally makes it visible again.
@@ -155,6 +156,8 @@ Partial Module mdlGproc
                     Else
                         If IsDBNull(rdr("TEBillRate")) = False Then
                             strData = strData & vbTab & (rdr("TEBillRate") * frmMaintime.DefInstance.txtCurMul.Text.Trim)
+                        Else
+                            strData += vbTab
                         End If
                     End If
 
@@ -173,6 +176,8 @@ Partial Module mdlGproc
                     Else
                         If IsDBNull(rdr("TECostRate")) = False Then
                             strData = strData & vbTab & (rdr("TECostRate") * frmMaintime.DefInstance.txtCurMul.Text.Trim)
+                        Else
+                            strData += vbTab
                         End If
                     End If
 

@@ -105,7 +105,7 @@ Partial Module mdlGproc
             cmd = Nothing
             If iJobCount <= 0 Then
                 MessageBox.Show("No records selected", "Information", MessageBoxButtons.OK, MessageBoxIcon.Information)
-
+                f.Close() : Kill(sFIniFile)
                 Exit Sub
             End If
             frmNavigator.DefInstance.Visible = False
@@ -159,6 +159,8 @@ Partial Module mdlGproc
                 Else
                     If IsDBNull(rdJobs.Item("ELCost")) = False Then
                         sJobs = sJobs & vbTab & (rdJobs.Item("ELCost") * frmMainExpense.DefInstance.txtCurMul.Text)
+                    Else
+                        sJobs = sJobs & vbTab
                     End If
                 End If
 
@@ -175,6 +177,8 @@ Partial Module mdlGproc
                         ' 30; a 10 markup gives 33; taxes 5+3+0 give 33 * 1.08 = 35.64.
                         dTemp2 = ((((dTemp1 * rdJobs.Item("ELUnits")) * (1 + (rdJobs.Item("ELMarkup") / 100))) * (1 + ((rdJobs.Item("ELTax1") + rdJobs.Item("ELTax2") + rdJobs.Item("ELTax3")) / 100))))
                         sJobs = sJobs & vbTab & dTemp2
+                    Else
+                        sJobs = sJobs & vbTab
                     End If
                 End If
                 ' When the memo is excluded, an empty field is still written so the columns after

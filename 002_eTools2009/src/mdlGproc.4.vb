@@ -596,15 +596,6 @@ Partial Friend Module mdlGproc
                             End Try
                         End If
                         frmMainUpdate.DefInstance.LblProject.Text = " Selected Records = " & rsPRCount
-
-                        ' Clears the activity, employee/vendor, expense, control and term counts,
-                        ' so after a project count they add nothing to Total_Size. The client and
-                        ' security counts are kept.
-                        rsACCount = 0
-                        rsEVCount = 0
-                        rsECCount = 0
-                        rsPCCount = 0
-                        rsTRCount = 0
                     End If
 
                 Case "ACTIVITY"

@@ -126,7 +126,7 @@ Partial Module mdlGproc
     Public Sub fp_SendEmpControl(ByRef objProg As frmSendReceive)
         Try
 
-            If isDirtEmpctn = True Then fp_BuildSQLString("Empctn")
+            If isDirtEmpctn = True Then fp_BuildSQLString("EmpCtn")
             ' Uses the same gating as project control, so the block is sent only when ChkEmpCnt is
             ' unchecked.
             If sSQLEC <> "" And frmMainUpdate.DefInstance.ChkEmpCnt.CheckState = CheckState.Unchecked And rsEmpCntlCount > 0 Then

@@ -11,7 +11,7 @@ Partial Module mdlGproc
     Public MyDataClient As String
     Public MyDataAccounts As String
 
-    Public g_dsTC As DataSet
+    Public g_dsTC As New DataSet
 
     Public isDirtyClient As Boolean
 
