@@ -44,8 +44,8 @@ Module mdlGDecl
     Public gb_CancelPressed As Boolean
     Public gs_chkViewTime As Boolean
     Public gs_chkViewExp As Boolean
-    Public ll_Top As Object
-    Public ll_frmLeft As Object
+    Public ll_Top As Integer
+    Public ll_frmLeft As Integer
     Public objBQInstrumentGlobal As Object
 
     'Receive: the whole file and its sections, with their record counts

@@ -54,10 +54,8 @@ Partial Module mdlGproc
                 ' parameter must be removed, or the insert would receive two values for one
                 ' placeholder.
                 cmd.Parameters.Clear()
-                ' The stored ID is the trimmed value plus one trailing space, so " FS1" is written
-                ' as "FS1 ". The lookup above uses the bare trimmed value, and both forms must
-                ' stay consistent with how existing IDs are kept.
-                cmd.Parameters.AddWithValue("@FSExpID", FSExpID.Trim() & " ")
+                ' The stored ID is the trimmed value the lookup above uses.
+                cmd.Parameters.AddWithValue("@FSExpID", FSExpID.Trim())
                 cmd.ExecuteNonQuery()
 
             End If
@@ -99,9 +97,9 @@ Partial Module mdlGproc
 
                 cmd.CommandText = sSQL
                 cmd.Parameters.Clear()
-                ' Trimmed ID plus one trailing space, matching the EFS insert. The positional
-                ' parameter list was cleared first.
-                cmd.Parameters.AddWithValue("@BudgetID", BudgetID.Trim() & " ")
+                ' The trimmed ID, as for the EFS insert. The positional parameter list was
+                ' cleared first.
+                cmd.Parameters.AddWithValue("@BudgetID", BudgetID.Trim())
                 cmd.ExecuteNonQuery()
 
             End If
