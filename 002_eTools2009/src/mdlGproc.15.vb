@@ -162,7 +162,7 @@ Partial Module mdlGproc
                                 If CBool(gf_GetRegSetting(gs_BQKey, "frmeToolsReceive", "ChkDelete2", "1")) Then
                                     If Not UCase(Right(DirectCast(objEmail.Attachments(j), Attachment).FileName, 2)) = "TE" And Not UCase(Right(DirectCast(objEmail.Attachments(j), Attachment).FileName, 2)) = "EL" And Not UCase(Right(DirectCast(objEmail.Attachments(j), Attachment).FileName, 2)) = "OT" Then
 
-                                        objPOP3.DeleteMessage(j)
+                                        objPOP3.DeleteMessage(CInt(lngCounter))
 
                                     Else
 
@@ -178,7 +178,8 @@ Partial Module mdlGproc
                                 End If
 
 NextMail:                       If CBool(gf_GetRegSetting(gs_BQKey, "frmeToolsReceive", "ChkDelete1", "1")) Then
-                                    objPOP3.DeleteMessage(j)
+                                    objPOP3.DeleteMessage(CInt(lngCounter))
+                                    intAttach += 1
                                 End If
                             Catch ex As Exception
                             End Try
@@ -189,7 +190,7 @@ NextMail:                       If CBool(gf_GetRegSetting(gs_BQKey, "frmeToolsRe
                 f.Label1.Text = "Downloading [" & CStr(lngCounter) & " ] Mail  of " & lngTotalMessages
 
             Next lngCounter
-            If CBool(gf_GetRegSetting(gs_BQKey, "frmeToolsReceive", "ChkDelete1", "1")) And j > 0 Then
+            If CBool(gf_GetRegSetting(gs_BQKey, "frmeToolsReceive", "ChkDelete1", "1")) And intAttach > 0 Then
                 MessageBox.Show("Downloaded Attachment(s) Deleted successfully from server.", "Information", MessageBoxButtons.OK, MessageBoxIcon.Information)
 
             End If
@@ -210,6 +211,7 @@ NextMail:                       If CBool(gf_GetRegSetting(gs_BQKey, "frmeToolsRe
 
                     If CBool(gf_GetRegSetting(gs_BQKey, "GENERAL", "Automatically_Download", "1")) Then
 
+                        frmNavigator.DefInstance.Visible = True
                         ReceiveData("Receive")
 
                     End If
