@@ -11,9 +11,9 @@ Partial Public Class frmMainUpdate
     Private Sub UltraTabControl1_SelectedTabChanged(ByVal sender As Object, ByVal e As Infragistics.Win.UltraWinTabControl.SelectedTabChangedEventArgs) Handles UltraTabControl1.SelectedTabChanged
         Try
             ' A Static local is set up only on the first call and keeps its value between calls.
-            ' After that it holds the tab that was selected when this handler last ran, which is
-            ' the tab now being left.
-            Static prevTab As Object = Me.UltraTabControl1.SelectedTab
+            ' It starts as the first tab, the one selected when the form opens, and then holds the
+            ' tab that was selected when this handler last ran: either way, the tab now being left.
+            Static prevTab As Object = Me.UltraTabControl1.Tabs(0)
             ' While a tab's check box is checked, View and Send are off. Otherwise they come on
             ' only when that tab's query string is non-empty; with an empty string they keep their
             ' previous state. The tab just left is rebuilt after this block, so its new string

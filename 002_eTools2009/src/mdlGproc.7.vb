@@ -158,6 +158,8 @@ Partial Module mdlGproc
                             ' when it is multiplied. For example, a rate of 50 with "1.25" writes
                             ' 62.5. Text that is not numeric raises an error that goes to ErrHnd.
                             MyDataEmpVen = MyDataEmpVen & VB.ControlChars.Tab & rs("EmpCostRate") * frmMainUpdate.DefInstance.txtCurMulEmp.Text
+                        Else
+                            MyDataEmpVen = MyDataEmpVen & VB.ControlChars.Tab
                         End If
                     End If
                     If frmMainUpdate.DefInstance.txtCurMulEmp.Text = "" Then
@@ -165,6 +167,8 @@ Partial Module mdlGproc
                     Else
                         If Not IsDBNull(rs("EmpBillRate")) Then
                             MyDataEmpVen = MyDataEmpVen & VB.ControlChars.Tab & rs("EmpBillRate") * frmMainUpdate.DefInstance.txtCurMulEmp.Text
+                        Else
+                            MyDataEmpVen = MyDataEmpVen & VB.ControlChars.Tab
                         End If
                     End If
                     MyDataEmpVen = MyDataEmpVen & VB.ControlChars.Tab & rs("EPFedTax") & ""

@@ -158,7 +158,9 @@ Namespace Global.Infragistics.Win.UltraWinGrid
                 Return Col.Width
             End Get
             Set(value As Integer)
-                Col.Width = value
+                ' The grid takes any width; DataGridView refuses one below its minimum (5 by default).
+                If value < Col.MinimumWidth Then Col.MinimumWidth = Math.Max(2, value)
+                Col.Width = Math.Max(2, value)
             End Set
         End Property
 
