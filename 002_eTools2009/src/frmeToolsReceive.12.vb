@@ -45,18 +45,20 @@ Partial Public Class frmeToolsReceive
     ''' Deletes the selected file(s) after asking, as the receivers do after an import.
     ''' </summary>
     Private Sub cmdDelete_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdDelete.Click
+        Dim aFiles As New ArrayList
         Dim sPath As String
         Dim i As Integer
         Try
-            If File1.SelectedIndex = -1 Then Exit Sub
+            ' The selection is taken before asking: under Mono the message box clears it.
+            For i = 0 To File1.Items.Count - 1
+                If File1.GetSelected(i) Then aFiles.Add(CStr(File1.Items(i)))
+            Next
+            If aFiles.Count = 0 Then Exit Sub
             If MessageBox.Show("Would you like to Delete the selected File(s)?", "Delete Confirmation", MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button2) = DialogResult.Yes Then
                 sPath = File1.Path
                 If Strings.Right(sPath, 1) <> "\" Then sPath = sPath & "\"
-                For i = File1.Items.Count - 1 To 0 Step -1
-                    If File1.GetSelected(i) Then
-                        System.IO.File.Delete(sPath & File1.Items(i))
-                        File1.Items.RemoveAt(i)
-                    End If
+                For Each sFile As String In aFiles
+                    System.IO.File.Delete(sPath & sFile)
                 Next
                 File1.Refresh()
             End If

@@ -138,7 +138,7 @@ Partial Public Class frmeToolsReceive
                                 ' This deletes every existing control row for the employee, not
                                 ' only the matching one. Later records for the same employee then
                                 ' find no rows after the reload.
-                                sDelSQL = "DELETE FROM EmployeeControl WHERE EmployeeID ='" & Replace(MyDataArrayEC(i + 1).Trim(), "'", "''") & " '  ;"
+                                sDelSQL = "DELETE FROM EmployeeControl WHERE EmployeeID ='" & Replace(MyDataArrayEC(i + 1).Trim(), "'", "''") & "'  ;"
                                 gf_ExecuteQuery(sDelSQL)
                                 ' Pending table changes are saved before the cached table is
                                 ' cleared and refilled, so the reload cannot discard them.

@@ -116,8 +116,9 @@ Partial Module mdlGproc
         If (MyDataArrayClient(pliIndex + 41).Trim & "") <> "" Then irowProject("ProjectMemo") = MyDataArrayClient(pliIndex + 41).Replace("'", "''")
         If (MyDataArrayClient(pliIndex + 42).Trim & "") <> "" Then irowProject("ContractLaborAmount") = MyDataArrayClient(pliIndex + 42).Replace("'", "''")
         If (MyDataArrayClient(pliIndex + 43).Trim & "") <> "" Then irowProject("ContractExpAmount") = MyDataArrayClient(pliIndex + 43).Replace("'", "''")
-        If (MyDataArrayClient(pliIndex + 44).Trim & "") <> "" Then irowProject("ProjectCountry") = (MyDataArrayClient(pliIndex + 44).Trim.Replace("'", "")).Replace(",", "") & "'"
+        If (MyDataArrayClient(pliIndex + 44).Trim & "") <> "" Then irowProject("ProjectCountry") = (MyDataArrayClient(pliIndex + 44).Trim.Replace("'", "")).Replace(",", "")
         If (MyDataArrayClient(pliIndex + 45).Trim & "") <> "" Then irowProject("FSID2") = MyDataArrayClient(pliIndex + 45).Trim.Replace("'", "")
+        If (MyDataArrayClient(pliIndex + 46).Trim & "") <> "" Then irowProject("ProjectConSettlementPercent") = MyDataArrayClient(pliIndex + 46).Trim
         If (MyDataArrayClient(pliIndex + 47).Trim & "") <> "" Then irowProject("ProjectOther1") = MyDataArrayClient(pliIndex + 47).Replace("'", "''")
         If (MyDataArrayClient(pliIndex + 48).Trim & "") <> "" Then irowProject("ProjectOther2") = MyDataArrayClient(pliIndex + 48).Replace("'", "''")
         If (MyDataArrayClient(pliIndex + 49).Trim & "") <> "" Then irowProject("ProjectOther3") = MyDataArrayClient(pliIndex + 49).Replace("'", "''")

@@ -106,8 +106,8 @@ CREATE TABLE Project (ProjectID VARCHAR(50) NOT NULL PRIMARY KEY, ParentProjectI
   DueDate DATETIME, ProjectBillSchedFreq VARCHAR(50), ProjectBillSchedRecurrAmt DOUBLE, DelayFSTriggerType DOUBLE,
   DelayFSTriggerValue DOUBLE, MessageOnInvoice TEXT, UseProjectMemoOnInv SMALLINT, StopatCtrlHrs SMALLINT,
   StopatCtrlExp SMALLINT, AlwaysInBR SMALLINT, NoTax SMALLINT, ProjectIRate DOUBLE, MSTNoItemTax SMALLINT,
-  METNoItemTax SMALLINT, ExpPartofContract SMALLINT, InvPrefix VARCHAR(50), InvNum VARCHAR(50),
-  InvPostFix VARCHAR(50), UseCustomInvNum SMALLINT, RetainagePercent DOUBLE, MaxRetainageAmt DOUBLE,
+  METNoItemTax SMALLINT, ExpPartofContract SMALLINT, InvPrefix INTEGER, InvNum INTEGER,
+  InvPostFix INTEGER, UseCustomInvNum SMALLINT, RetainagePercent DOUBLE, MaxRetainageAmt DOUBLE,
   FixedFee DOUBLE, FixedFeePercentage DOUBLE);
 
 CREATE TABLE ProjectControl (ProjectControlID CHAR(36) NOT NULL PRIMARY KEY, ProjectID VARCHAR(50),
