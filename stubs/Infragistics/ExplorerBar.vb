@@ -155,7 +155,9 @@ Namespace Global.Infragistics.Win.UltraWinExplorerBar
                 If g IsNot Nothing Then
                     e.Graphics.FillRectangle(SystemBrushes.Control, rc)
                     e.Graphics.DrawRectangle(SystemPens.ControlDark, rc)
-                    TextRenderer.DrawText(e.Graphics, g.Text, New Font(Font, FontStyle.Bold), rc, ForeColor, TextFormatFlags.VerticalCenter Or TextFormatFlags.NoPrefix)
+                    Using bold As New Font(Font, FontStyle.Bold)
+                        TextRenderer.DrawText(e.Graphics, g.Text, bold, rc, ForeColor, TextFormatFlags.VerticalCenter Or TextFormatFlags.NoPrefix)
+                    End Using
                 Else
                     If o Is ActiveItem Then e.Graphics.FillRectangle(Brushes.PaleGoldenrod, rc)
                     rc.X += 12

@@ -140,7 +140,7 @@ Namespace Global.Infragistics.Win.UltraWinGrid
     Public Class UltraGridColumn
         Private ReadOnly owner As UltraGridBase
         Private sort As SortIndicator
-        Friend Col As DataGridViewColumn
+        Friend ReadOnly Col As DataGridViewColumn
         Public ReadOnly Property Key As String
         Public ReadOnly Property Header As ColumnHeader
         Public Property ValueList As UltraDropDown
@@ -290,8 +290,11 @@ Namespace Global.Infragistics.Win.UltraWinGrid
             If c Is Nothing OrElse c.Style <> ColumnStyle.CheckBox Then Return
             Dim s = Convert.ToString(e.Value), b As Boolean
             If IsNumeric(s) Then b = CDbl(s) <> 0 Else Boolean.TryParse(s, b)
-            e.Paint(e.CellBounds, DataGridViewPaintParts.All And Not DataGridViewPaintParts.ContentForeground)
             Dim r = e.CellBounds
+            Using br As New SolidBrush(If((e.State And DataGridViewElementStates.Selected) <> 0, e.CellStyle.SelectionBackColor, e.CellStyle.BackColor))
+                e.Graphics.FillRectangle(br, r)
+            End Using
+            e.Paint(r, DataGridViewPaintParts.Border)
             ControlPaint.DrawCheckBox(e.Graphics, r.X + (r.Width - 13) \ 2, r.Y + (r.Height - 13) \ 2, 13, 13, If(b, ButtonState.Checked, ButtonState.Normal) Or ButtonState.Flat)
             e.Handled = True
         End Sub
