@@ -1215,7 +1215,7 @@ Exit_Here:
                 If gf_CheckLicensing(cnGlobal, gs_CoName, "ET09", "eTools", "2009V100") = True Then
                     Dim strKey As String
                     strKey = InputKey.Trim
-                    If gf_ValidateAndSaveRegKey(strKey, gs_CoName, gs_ProdCode, gs_ProdAppendChars) = True Then
+                    If gf_ValidateAndSaveRegKey(strKey, gs_CoName, gs_ProdCode, gs_ProdAppendChars) = 2 Then
                         MessageBox.Show("Registered Succesfully!", "eTools Registration", MessageBoxButtons.OK, MessageBoxIcon.Information)
                     Else
                         MessageBox.Show("Registration failed!", "eTools Registration", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)

@@ -26,7 +26,7 @@ Friend Class Dialogs
 
     Private Sub tmr_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles tmr.Tick
         For Each f As Form In Application.OpenForms
-            If Not f.Modal OrElse Not f.Visible Then Continue For
+            If Not f.Modal OrElse Not f.Visible OrElse Not f.Enabled Then Continue For
             If f.GetType().Name = "MessageBoxForm" Then
                 Messages.Add(CStr(f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f)))
                 If answers.Count > 0 Then lastAnswer = answers.Dequeue()
