@@ -225,7 +225,7 @@ Partial Public Class FrmStartUp
             ' The database is copied under its own file name into AppPath and overwritten if
             ' present. For example, "C:\Data\BQ.mdb" becomes AppPath & "\BQ.mdb", and the copy is
             ' what gets attached.
-            tempFile = s.Substring(s.LastIndexOf("\") + 1)
+            tempFile = s.Substring(s.LastIndexOf(IO.Path.DirectorySeparatorChar) + 1)
             tempFile = AppPath & "\" & tempFile
             ' The True argument lets an earlier copy with the same name be overwritten.
             System.IO.File.Copy(s, tempFile, True)
@@ -319,7 +319,7 @@ Partial Public Class FrmStartUp
                     Exit Try
                 End Try
             Catch ex As Exception
-                Exit Try
+                Throw
             End Try
             Exit Sub
         Catch ex As Exception

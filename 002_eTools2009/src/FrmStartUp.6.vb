@@ -596,7 +596,7 @@ gf_checkversion3SQLst_Error2:
         Dim diagFolder As FolderBrowserDialog
         Try
             diagFolder = New FolderBrowserDialog
-            diagFolder.ShowDialog()
+            If diagFolder.ShowDialog() <> DialogResult.OK Then Exit Try
             Me.txtAutoUpdatefolder.Text = diagFolder.SelectedPath
             gf_SaveRegSetting(gs_BQKey, "GENERAL", "UPDATE_FOLDER", Me.txtAutoUpdatefolder.Text.Trim())
 
@@ -632,7 +632,7 @@ gf_checkversion3SQLst_Error2:
     Private Sub cmdPickDir_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdPickDir.Click
 
         Dim diagFolder As New FolderBrowserDialog
-        diagFolder.ShowDialog()
+        If diagFolder.ShowDialog() <> DialogResult.OK Then Exit Sub
         Me.txtDirName.Text = diagFolder.SelectedPath
 
     End Sub

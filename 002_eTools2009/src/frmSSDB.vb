@@ -327,10 +327,10 @@ skipDBName:
 #End Region
 
     ''' <summary>
-    ''' Closing also runs on Cancel, so the entered settings are saved whether or not a database was
-    ''' accepted.
+    ''' Closing also runs on Cancel; the entered settings are saved only when a database was accepted.
     ''' </summary>
     Private Sub frmSSDB_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles Me.Closing
+        If Not _success Then Exit Sub
 
         gp_WritetoReg("Software\BRINOMEX\" & gs_BQKey, "UseWinAuth", chkUseWinAuth.CheckState)
         gp_WritetoReg("Software\BRINOMEX\" & gs_BQKey, "DataSource", Me.cmbServerName.Text.Trim)

@@ -927,7 +927,7 @@ Exit_Here:
 
     Private Function lf_MakeConnection(ByRef filetocheck As String, ByRef ConnectString As String) As Boolean
         'This procedure just checks for wrong passwd and displays message
-        'Will return True if the passwd is matching, not otherwise.
+        'Will return False after a wrong passwd, True otherwise (other errors are reported).
         '*** Procedure calling this proc will loop thru until returns True
         'This procedure only accepts full path and file name
         '****
@@ -973,6 +973,7 @@ Exit_Here:
                 ConnectString = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & gs_TempDBDir & ";Jet OLEDB:Database Password=" & retstring
             Else
                 gp_ExceptionHandler(ex, False, "BillQuick eTools 2008", True)
+                Return True
             End If
 
             lf_MakeConnection = False

@@ -348,9 +348,9 @@ EventExitSub:
         X = -1
 
         If skipFileDialog = False Then
-            gs_TempDBDir = displayDialog(True)
+            fs_dbdir = displayDialog(True)
         Else
-            gs_TempDBDir = dbDir
+            fs_dbdir = dbDir
         End If
 
         System.Windows.Forms.Application.DoEvents()
