@@ -250,10 +250,9 @@ Partial Public Class frmMainExpense
             fp_CustomLabelsOnMainExpenseLoad()
 
             ' Paths over 70 characters show their first 17 characters, then "...", then the part
-            ' from the last backslash, for example the first 17 characters + "...\Books.mdb". With
-            ' no backslash, LastIndexOf gives -1, Substring throws, and the Catch handles it.
+            ' from the last path separator, for example the first 17 characters + "...\Books.mdb".
             If gs_DBDir.Length > 70 Then
-                frmNavigator.DefInstance.StatusStrip1.Items(0).Text = "Send Expenses (" & gs_DBDir.Substring(0, 17) & "..." & gs_DBDir.Substring(gs_DBDir.LastIndexOf("\")) & ")"
+                frmNavigator.DefInstance.StatusStrip1.Items(0).Text = "Send Expenses (" & gs_DBDir.Substring(0, 17) & "..." & gs_DBDir.Substring(gs_DBDir.LastIndexOf(IO.Path.DirectorySeparatorChar)) & ")"
             Else
                 frmNavigator.DefInstance.StatusStrip1.Items(0).Text = "Send Expenses (" & gs_DBDir & ")"
             End If
@@ -366,7 +365,6 @@ Partial Public Class frmMainExpense
             frmNavigator.DefInstance.Focus()
             frmNavigator.DefInstance.StatusStrip1.Items(0).Text = "eTools Navigation Screen"
         End Try
-        If Not objBQInstrumentGlobal Is Nothing Then objBQInstrumentGlobal.StartUsageTrack(Me.Name)
     End Sub
 
     Private Sub chkSkipEmail_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles chkSkipEmail.Click

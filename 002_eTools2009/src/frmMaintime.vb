@@ -612,10 +612,10 @@ Public Class frmMaintime
          fp_CustomLabelsOnMainTimeLoad()
 
          ' Long paths are shortened to the first 17 characters, then "...", then the text from the
-         ' last backslash. An 80-character path ending in "\data.mdb" shows 17 + 3 + 9 = 29
+         ' last path separator. An 80-character path ending in "\data.mdb" shows 17 + 3 + 9 = 29
          ' characters.
          If gs_DBDir.Length > 70 Then
-            frmNavigator.DefInstance.StatusStrip1.Items(0).Text = "Send Time (" & gs_DBDir.Substring(0, 17) & "..." & gs_DBDir.Substring(gs_DBDir.LastIndexOf("\")) & ")"
+            frmNavigator.DefInstance.StatusStrip1.Items(0).Text = "Send Time (" & gs_DBDir.Substring(0, 17) & "..." & gs_DBDir.Substring(gs_DBDir.LastIndexOf(IO.Path.DirectorySeparatorChar)) & ")"
          Else
             frmNavigator.DefInstance.StatusStrip1.Items(0).Text = "Send Time (" & gs_DBDir & ")"
          End If
