@@ -379,14 +379,14 @@ Partial Public Class frmMainExpense
                 cmdSend.Text = "&Save"
                 ' The button image comes from AppPath\Misc. A missing file throws after the button
                 ' text has already changed, and the Catch reports it.
-                cmdSend.Image = Image.FromFile(AppPath & "\Misc\save.gif")
+                cmdSend.Image = Image.FromFile(IO.Path.Combine(AppPath, "Misc", "save.gif"))
             Else 'user will send e-mail
                 txt_To.Enabled = True
                 Txt_From.Enabled = True
                 Txt_Subj.Enabled = True
                 chkSaveEmailAddress.Enabled = True
                 cmdSend.Text = "&Send"
-                cmdSend.Image = Image.FromFile(AppPath & "\Misc\email.gif")
+                cmdSend.Image = Image.FromFile(IO.Path.Combine(AppPath, "Misc", "email.gif"))
             End If
         Catch ex As Exception
             gp_ExceptionHandler(ex, False, "BillQuick eTools 2008", True)

@@ -759,7 +759,7 @@ Partial Public Class frmMainUpdate
 			' path ending in "\Data.mdb" shows as its first 17 characters + "..." + "\Data.mdb".
 			' Paths of 70 characters or fewer are shown in full.
 			If gs_DBDir.Length > 70 Then
-				frmNavigator.DefInstance.StatusStrip1.Items(0).Text = "Send Other (" & gs_DBDir.Substring(0, 17) & "..." & gs_DBDir.Substring(gs_DBDir.LastIndexOf("\")) & ")"
+				frmNavigator.DefInstance.StatusStrip1.Items(0).Text = "Send Other (" & gs_DBDir.Substring(0, 17) & "..." & gs_DBDir.Substring(gs_DBDir.LastIndexOf(IO.Path.DirectorySeparatorChar)) & ")"
 
 			Else
 				frmNavigator.DefInstance.StatusStrip1.Items(0).Text = "Send Other (" & gs_DBDir & ")"

@@ -204,7 +204,7 @@ Partial Public Class frmMainUpdate
                 ' Image.FromFile reads from the Misc folder under AppPath. If the file is missing,
                 ' the error reaches the handler below after the caption has already changed. The
                 ' loaded image also keeps the file open while it is in use.
-                cmdSend.Image = Image.FromFile(AppPath & "\Misc\save.gif")
+                cmdSend.Image = Image.FromFile(IO.Path.Combine(AppPath, "Misc", "save.gif"))
 
             Else
                 txt_To.Enabled = True
@@ -214,7 +214,7 @@ Partial Public Class frmMainUpdate
 
                 'eTrav 1.8 change : Changed cmdSend.Text to "&Send"
                 cmdSend.Text = "&Send"
-                cmdSend.Image = Image.FromFile(AppPath & "\Misc\email.gif")
+                cmdSend.Image = Image.FromFile(IO.Path.Combine(AppPath, "Misc", "email.gif"))
 
 
             End If

@@ -851,12 +851,12 @@ Public Class frmMaintime
             ' The images are read from the Misc folder under AppPath. A missing file throws and is
             ' reported by the handler below. cmdSend_Click branches on chkSkipEmail, not on this
             ' caption.
-            cmdSend.Image = Image.FromFile(AppPath & "\Misc\save.gif")
+            cmdSend.Image = Image.FromFile(IO.Path.Combine(AppPath, "Misc", "save.gif"))
          Else
 
             txt_To.Enabled = True : Txt_From.Enabled = True : Txt_Subj.Enabled = True
             chkSaveEmailAddress.Enabled = True : cmdSend.Text = "&Send"
-            cmdSend.Image = Image.FromFile(AppPath & "\Misc\email.gif")
+            cmdSend.Image = Image.FromFile(IO.Path.Combine(AppPath, "Misc", "email.gif"))
 
          End If
 
