@@ -14,6 +14,9 @@ Partial Module mdlGproc
     Public rsSecCount As Long
     Public rsAcctCount As Long
     Public rsAICount As Long
+    ' sSQLAcct holds the accounts of one tab's selection, of the Activity tab (True) or of the
+    ' Expense tab (False), whichever selected codes last; a tab empties it only when it is its own.
+    Private fb_AcctOfActivity As Boolean
     ' fp_BuildRS's size estimate in units of 1024 characters: each count times the length of the
     ' record template of its section.
     Public Total_Size As Double
@@ -101,6 +104,7 @@ Partial Module mdlGproc
 
                 Case "ACTIVITY"
                     sSQLAc = "" : sSQLAGID = "" : sSQLAGD = ""
+                    If fb_AcctOfActivity Then sSQLAcct = ""
                     If Not .ChkActivity.Checked Then
                         If .optActiivtyGrp.Checked Then
                             ' Group queries always carry a WHERE: View replaces one without it by
@@ -114,12 +118,15 @@ Partial Module mdlGproc
                             If .OptActivityB.Checked Then fp_SQLAnd(sW, "ActivityBillable=-1")
                             If .OptActivityNB.Checked Then fp_SQLAnd(sW, "(ActivityBillable=0 OR ActivityBillable IS NULL)")
                             sSQLAc = fp_SQLSelect("Activity", sW)
+                            sSQLAcct = fp_SQLAccounts("Activity", "ActivityID", sW)
+                            fb_AcctOfActivity = True
                         End If
                     End If
                     fp_BuildRS(If(.optActiivtyGrp.Checked, "ActGrp", "ACTIVITY"))
 
                 Case "EXP"
                     sSQLEx = "" : sSQLEXGID = "" : sSQLEXGD = ""
+                    If Not fb_AcctOfActivity Then sSQLAcct = ""
                     If Not .ChkExpense.Checked Then
                         If .optExpenseGrp.Checked Then
                             sW = "XGID IS NOT NULL"
@@ -131,6 +138,8 @@ Partial Module mdlGproc
                             If .OptExpenseB.Checked Then fp_SQLAnd(sW, "ExpBillable=-1")
                             If .OptExpenseNB.Checked Then fp_SQLAnd(sW, "(ExpBillable=0 OR ExpBillable IS NULL)")
                             sSQLEx = fp_SQLSelect("Expense", sW)
+                            sSQLAcct = fp_SQLAccounts("Expense", "ExpID", sW)
+                            fb_AcctOfActivity = False
                         End If
                     End If
                     fp_BuildRS(If(.optExpenseGrp.Checked, "ExpGrp", "EXP"))
@@ -197,6 +206,13 @@ Partial Module mdlGproc
 
     Private Function fp_SQLSelect(ByVal sTable As String, ByVal sWhere As String) As String
         Return "SELECT * FROM " & sTable & If(sWhere = "", "", " WHERE (" & sWhere & ")") & ";"
+    End Function
+
+    ' The AccountList rows named as income or expense account by the selected rows of sTable, one
+    ' per such row, with its sID third: the fields fp_sendAccounts writes.
+    Private Function fp_SQLAccounts(ByVal sTable As String, ByVal sID As String, ByVal sWhere As String) As String
+        Return "SELECT AccountList.AccountID, AccountList.AccountName, " & sTable & "." & sID & ", AccountList.AccountTypeID FROM AccountList, " & sTable &
+            " WHERE (AccountList.AccountID=" & sTable & ".IncomeAccountID OR AccountList.AccountID=" & sTable & ".ExpenseAccountID)" & If(sWhere = "", "", " AND (" & sWhere & ")") & ";"
     End Function
 
     ' "sColumn IN (SELECT sColumn FROM sTable WHERE (sWhere))": the rows that belong to the
@@ -267,7 +283,7 @@ Partial Module mdlGproc
                 ' Every writer moves the bar up to its own count, so the sum of all counts bounds it.
                 lTotal = rsEVCount + rsSecCount + rsCLCount + rsCliContactCount + rsACCount + rsECCount + rsPRCount + rsFSPRcount + rsFSDCount + rsEFSPRcount + rsEFSDCount + rsBudgetCount + rsBudgetACount + rsBudgetECount + rsPCCount + rsAICount + rsEmpCntlCount + rsEmpAICount + rsTRCount
                 ' The client and project writers name terms and currencies from g_dsTC.
-                If g_dsTC.Tables("TERMS") Is Nothing Then gp_FillTermsANDCurrencyDataTables(0)
+                gp_FillTermsANDCurrencyDataTables(0)
 
                 If IsDBNull(gs_UserID) OrElse gs_UserID = String.Empty Then gs_UserID = "SUPERVISOR"
                 sFileName = UCase(gs_UserID) & "_" & Format(Now, "dd MMM yyy hhmmss") & ".ot"
@@ -296,7 +312,9 @@ Partial Module mdlGproc
                 ' Each writer checks its own "Do not send" box and count, and sets fb_DataOK; the
                 ' first failure stops the file. Fee schedules and budgets are only collected, and
                 ' go out on the project line, so they come before it; their strings and the terms
-                ' string are emptied first, as their writers do not always empty them.
+                ' string are emptied first, as their writers do not always empty them. The receiver
+                ' reads one <ACC> section, the accounts of the tab that built sSQLAcct, after
+                ' that tab's section.
                 fb_DataOK = True
                 fp_SendEmpOrVenGrp(frmProg)
                 If fb_DataOK Then fp_SendSecurity(frmProg)
@@ -305,9 +323,11 @@ Partial Module mdlGproc
                 If fb_DataOK Then
                     If .optActiivtyGrp.Checked Then fp_SendActGrp(frmProg) Else fp_sendActivitydata(frmProg)
                 End If
+                If fb_DataOK And sSQLAcct <> "" And fb_AcctOfActivity Then fp_sendAccounts(True)
                 If fb_DataOK Then
                     If .optExpenseGrp.Checked Then fp_SendExpGrp(frmProg) Else fp_sendExpensedata(frmProg)
                 End If
+                If fb_DataOK And sSQLAcct <> "" And Not fb_AcctOfActivity Then fp_sendAccounts(False)
                 MyDataFeeSchedule = "" : MyDataFeeSchDetail = "" : MyDataEFeeSchedule = "" : MyDataEFeeSchDetail = ""
                 MyDataBudget = "" : MyDataBudgetActivity = "" : MyDataBudgetExpense = "" : MyDataTER = ""
                 If fb_DataOK Then fp_sendFeeSchedule(frmProg)

@@ -288,6 +288,21 @@ Public Class ReceiveTests
     End Sub
 
     ''' <summary>
+    ''' An activity code is sent with the account that it names as income account (&lt;ACC&gt;);
+    ''' received into an empty database, the account is added to AccountList.
+    ''' </summary>
+    <Fact>
+    Public Sub ActivityAccountRoundTrip()
+        UseDatabase(OtherRows.Concat({"INSERT INTO AccountList VALUES ('I1','Fees','Income');"}).ToArray())
+        Dim sFile As String = SendOther("A")
+        Assert.Contains(vbTab & "<ACC>" & vbTab & "I1" & vbTab & "Fees" & vbTab & "A1" & vbTab & "Income" & vbTab & "<ACC/>", File.ReadAllText(sFile))
+
+        Dim db2 As String = UseDatabase()
+        Receive(Path.GetDirectoryName(sFile), Sub(f) Return, DialogResult.Yes)
+        Assert.Equal("I1|Fees|Income" & vbLf, Rows(db2, "AccountList"))
+    End Sub
+
+    ''' <summary>
     ''' Rules of the expense code, project and employee control families for records the database
     ''' already has: kept (noted in the preview), asked about (No keeps, Yes overwrites), overwritten.
     ''' </summary>
