@@ -10,17 +10,6 @@ Public Class DatabaseTests
     Private Const REG_DB As String = "Software\BRINOMEX\ET100"
     Private Const LICENCE As String = "The License Key / Company Name could not be validated!"
 
-    ' The current database as Sub main leaves it before the licence check.
-    Private Shared Function OpenCurrent(ByVal ParamArray rows() As String) As String
-        Dim file As String = MakeDatabase(rows)
-        cnGlobal.Close()
-        gs_BQKey = "ET100"
-        gi_askforDatafile = 0
-        gp_GetDBInfo("REG")
-        Assert.True(gb_fileOK)
-        Return file
-    End Function
-
     <Fact>
     Public Sub StandardDatabaseIsCheckedRefusedByTheLicenceAndTheCurrentOneStays()
         Dim chosen As String = MakeDatabase()

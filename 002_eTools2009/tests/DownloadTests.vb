@@ -24,10 +24,7 @@ Public Class DownloadTests
     Private mails() As String
 
     Public Sub New()
-        MakeDatabase("INSERT INTO Company (CoName) VALUES ('Test Co');")
-        cnGlobal.Close()
-        gi_askforDatafile = 0
-        gp_GetDBInfo("REG")
+        OpenCurrent("INSERT INTO Company (CoName) VALUES ('Test Co');")
         Directory.CreateDirectory(folder)
         If File.Exists(readMailsFile) Then File.Delete(readMailsFile)
         listener.Start()

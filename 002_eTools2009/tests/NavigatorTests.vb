@@ -17,11 +17,7 @@ Public Class NavigatorTests
     ' The state Sub main leaves after its licence check (refused: one paid seat, ET09E), then the
     ' navigator as Application.Run shows and activates it.
     Private Shared Function Open(ByVal ParamArray rows() As String) As frmNavigator
-        MakeDatabase(rows)
-        cnGlobal.Close()
-        gs_BQKey = "ET100"
-        gi_askforDatafile = 0
-        gp_GetDBInfo("REG")
+        OpenCurrent(rows)
         gs_SecurityOn = isSecurityOn()
         gp_GetCompanyInfo()
         gf_CheckLicensing(cnGlobal, gs_CoName, "ET09", "eTools", "2009V100")

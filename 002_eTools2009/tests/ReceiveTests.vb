@@ -63,11 +63,7 @@ Public Class ReceiveTests
     ' Makes a database from schema.sql plus rows and opens it as Sub main opens the current
     ' database before its licence check; settings go to this test's key.
     Private Function UseDatabase(ByVal ParamArray rows() As String) As String
-        Dim file As String = MakeDatabase(rows)
-        cnGlobal.Close()
-        gi_askforDatafile = 0
-        gp_GetDBInfo("REG")
-        Assert.True(gb_fileOK)
+        Dim file As String = OpenCurrent(rows)
         gp_SetDecFormat()
         gs_BQKey = sKey
         Return file

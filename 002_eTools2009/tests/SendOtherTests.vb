@@ -38,12 +38,8 @@ Public Class SendOtherTests
     ' Behind the licence: the database opened as Sub main opens it, then the navigator's menu item.
     Private Shared Function OpenSendOther(ByVal tool As String) As frmMainUpdate
         If IsLoaded_frmMainUpdate Then frmMainUpdate.DefInstance.Close()
-        MakeDatabase(Rows)
-        cnGlobal.Close()
-        gs_BQKey = "ET100"
-        gi_askforDatafile = 0
+        OpenCurrent(Rows)
         gf_SaveRegSetting(gs_BQKey, "frmMainUpdate", "chkSaveEmailAddress", "0")
-        gp_GetDBInfo("REG")
         gp_cnGlobal(True)
         frmNavigator.DefInstance.Show()
         GetType(frmNavigator).GetMethod("UltraToolbarsManager1_ToolClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(frmNavigator.DefInstance, New Object() {Nothing, New ToolClickEventArgs(New ButtonTool(tool))})

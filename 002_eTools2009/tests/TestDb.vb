@@ -21,4 +21,15 @@ Friend Module TestDb
         gp_WritetoReg("Software\BRINOMEX\ET100", "DataProvider", "JET")
         Return file
     End Function
+
+    ' A database made as MakeDatabase does, opened as Sub main opens it before the licence check.
+    Friend Function OpenCurrent(ByVal ParamArray rows() As String) As String
+        Dim file As String = MakeDatabase(rows)
+        cnGlobal.Close()
+        gs_BQKey = "ET100"
+        gi_askforDatafile = 0
+        gp_GetDBInfo("REG")
+        Assert.True(gb_fileOK)
+        Return file
+    End Function
 End Module
