@@ -176,6 +176,8 @@ Partial Public Class FrmStartUp
                 WzTabcontrol.SelectedTab = WzTabcontrol.Tabs("SendData")
             Case "LicReg"
             Case "SendData"
+                gf_SaveRegSetting("ET100", "frmEmailSettings", "EmailUsing", IIf(optUseMAPI.Checked, "MAPI", "SMTP"))
+                txtSMTPPort.Text = txtSPort.Text
                 ls_RecMode = gf_GetRegSetting("ET100", "frmEmailSettings", "EmailUsing", "")
                 ' Only the exact text "MAPI" selects MAPI; anything else, including an empty
                 ' value, selects SMTP.
@@ -228,14 +230,9 @@ Partial Public Class FrmStartUp
                 optmailyes.Enabled = True
                 optmailno.Enabled = True
 
-                ' The radio buttons tested here are the ones just loaded from the registry above,
-                ' not what the user picked on the SendData tab.
+                ' The radio buttons tested here are the ones the user left on the SendData tab,
+                ' stored and read back above.
                 If GotoAdvSettings.Checked = True And optUseSMTP.Checked = True Then
-                    ' This reads the same "txtSMTPPort" entry already shown in txtSPort.
-                    ls_AuthMethod = gf_GetRegSetting(gs_BQKey, "frmEmailSettings", "txtSMTPPort", "")
-                    If ls_AuthMethod <> "" Then
-                        txtSMTPPort.Text = ls_AuthMethod
-                    End If
                     ls_POPPort = ""
                     ls_POPPort = "Pickup (Uses your local SMTP Server)"
                     ls_POPPort = ls_POPPort & vbLf + "Port (Uses your local Outllook Default SMTP port settings)"

@@ -202,6 +202,9 @@ Partial Public Class FrmStartUp
 #End Region
 
 
+    ' The wizard's own thread: SendDataFile runs on another and reports through this one.
+    Private uiContext As SynchronizationContext = SynchronizationContext.Current
+
     Private Sub SendDataFile()
         Try
             Dim myMail As MailMessage
@@ -245,23 +248,23 @@ Partial Public Class FrmStartUp
                 .Attachments.Add(attach)
             End With
 
-            ' Host, port, delivery method and credentials are only applied when the saved
-            ' Authenticate value is true. Otherwise the SmtpClient keeps its defaults.
+            settingValue = gf_GetRegSetting(gs_BQKey, "frmEmailSettings", "SMTPServer", "")
+            If settingValue <> "" Then
+                smtpMail.Host = settingValue.Trim
+            End If
+
+            settingValue = gf_GetRegSetting(gs_BQKey, "frmEmailSettings", "txtSMTPPort", "")
+            If settingValue <> "" Then
+                ' A non-numeric port makes CInt throw. The outer Catch then shows the
+                ' generic e-mail settings warning.
+                smtpMail.Port = CInt(settingValue.Trim)
+            End If
+
+            ' Delivery method and credentials are only applied when the saved Authenticate value
+            ' is true. Otherwise the SmtpClient keeps its defaults.
             settingValue = gf_GetRegSetting(gs_BQKey, "frmEmailSettings", "Authenticate", "")
             If settingValue <> "" Then
                 If CBool(settingValue) Then
-                    settingValue = gf_GetRegSetting(gs_BQKey, "frmEmailSettings", "SMTPServer", "")
-                    If settingValue <> "" Then
-                        smtpMail.Host = settingValue.Trim
-                    End If
-
-                    settingValue = gf_GetRegSetting(gs_BQKey, "frmEmailSettings", "txtSMTPPort", "")
-                    If settingValue <> "" Then
-                        ' A non-numeric port makes CInt throw. The outer Catch then shows the
-                        ' generic e-mail settings warning.
-                        smtpMail.Port = CInt(settingValue.Trim)
-                    End If
-
                     settingValue = gf_GetRegSetting(gs_BQKey, "frmEmailSettings", "DeliveryMethod", "")
                     If (settingValue <> "") Then
                         Select Case UCase(settingValue)
@@ -309,7 +312,7 @@ Partial Public Class FrmStartUp
             smtpMail.EnableSsl = CBool(settingValue)
             Try
                 smtpMail.Send(myMail)
-                MessageBox.Show("Your Database has been successfully sent!", "Email Send Status", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                uiContext.Post(Sub() MessageBox.Show("Your Database has been successfully sent!", "Email Send Status", MessageBoxButtons.OK, MessageBoxIcon.Information), Nothing)
                 Try
                     ' The attachment is disposed before the delete because it holds the copied
                     ' file open. The copy is only removed after a successful send.
@@ -327,15 +330,15 @@ Partial Public Class FrmStartUp
             ' The exception message text alone picks which notice is shown. Any text not matched
             ' here gets the generic warning.
             If ex.Message = "Could not access 'CDO.Message' object." Then
-                MessageBox.Show("Unable to send your Database! One or more required parameters missing.", "Message", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                uiContext.Post(Sub() MessageBox.Show("Unable to send your Database! One or more required parameters missing.", "Message", MessageBoxButtons.OK, MessageBoxIcon.Information), Nothing)
             ElseIf (ex.Message = "Invalid mail attachment '" & gs_DBDir & "'.") Then
-                MessageBox.Show("It seems that the Database " & gs_DBDir & vbCrLf & "is in use and could not be send!" & vbCrLf, "Message", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                uiContext.Post(Sub() MessageBox.Show("It seems that the Database " & gs_DBDir & vbCrLf & "is in use and could not be send!" & vbCrLf, "Message", MessageBoxButtons.OK, MessageBoxIcon.Information), Nothing)
             Else
-                MessageBox.Show("Please check the Email settings again!", "DataFile not Sent!", MessageBoxButtons.OK, MessageBoxIcon.Warning)
+                uiContext.Post(Sub() MessageBox.Show("Please check the Email settings again!", "DataFile not Sent!", MessageBoxButtons.OK, MessageBoxIcon.Warning), Nothing)
             End If
         Finally
             ' The label is hidden whether the send succeeded or failed.
-            lblsenddatabse.Visible = False
+            uiContext.Post(Sub() lblsenddatabse.Visible = False, Nothing)
         End Try
     End Sub
 

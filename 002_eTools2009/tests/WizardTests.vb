@@ -18,8 +18,8 @@ Public Class WizardTests
         AppPath = Directory.CreateDirectory(file & ".app").FullName
     End Sub
 
-    ' Every step with a desktop database file, SMTP on the given port, the file mailed to two
-    ' addresses and a POP3 account; Finish.
+    ' Every step with a desktop database file, SMTP on the port typed on the Send Data page and no
+    ' authentication, the file mailed to two addresses and a POP3 account; Finish.
     Private Shared Sub RunWizard(ByVal file As String, ByVal smtpPort As Integer, ByVal d As Dialogs)
         Using f As New FrmStartUp()
             d.OnModal = Sub(m As Form) ChooseFile(m, file)
@@ -34,10 +34,9 @@ Public Class WizardTests
             f.optUseSMTP.PerformClick()
             f.txtSendFrom.Text = "office@example.test"
             f.txtSMTPServer.Text = "127.0.0.1"
+            f.txtSPort.Text = smtpPort.ToString()
             f.btnNext.PerformClick()
-            f.chkUseSMTPAuth.Checked = True
-            f.cmbDelivery.Text = "Network"
-            f.txtSMTPPort.Text = smtpPort.ToString()
+            Assert.Equal(smtpPort.ToString(), f.txtSMTPPort.Text)
             f.btnNext.PerformClick()
             f.optmailyes.Checked = True
             f.txtDBEmailTo.Text = "ann@example.test;bob@example.test"
@@ -107,6 +106,7 @@ Public Class WizardTests
     End Sub
 
     ' P4's wizard step: the catalogs of the server that hold BQSTable; the chosen one is opened.
+    ' Then the mail sending mode left as shown (MAPI) is the one stored.
     <Fact>
     Public Sub WizardSqlStepListsTheCatalogsWithBQSTableAndOpensTheChosenOne()
         MakeCatalog("etools_a_wz", "INSERT INTO Company (CoName) VALUES ('SQL Co');")
@@ -127,6 +127,11 @@ Public Class WizardTests
             f.cmbDatabaseName.Text = "etools_a_wz"
             f.btnNext.PerformClick()
             Assert.Equal("SQL Co", f.txtCoName.Text)
+            f.btnNext.PerformClick()
+            f.btnNext.PerformClick()
+            Assert.Equal("MAPI", gf_GetRegSetting("ET100", "frmEmailSettings", "EmailUsing"))
+            Assert.True(f.optUseMAPI.Checked)
+            Assert.NotEqual("SMTPSettings", f.WzTabcontrol.SelectedTab.Key)
             Assert.Empty(d.Messages)
         End Using
         Assert.Contains("etools_a_wz", listed)
