@@ -169,7 +169,8 @@ namespace ObsaNia.POP3
 
 					case  "quoted-printable":
 						this._isMultipartDigest = true;
-						this.ParseEmail(buffer, "");
+						// The text ends before the server's "." terminator line.
+						this.ParseEmail(buffer.Substring(0, buffer.Length - 3), "");
 						this.body = Utils.GetTextMessage(buffer, "quoted-printable", Charset);
 						break;
 

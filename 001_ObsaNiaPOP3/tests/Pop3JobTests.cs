@@ -151,7 +151,9 @@ namespace ObsaNia.POP3.Tests
 		[Fact]
 		public void L3_FetchAndReadMessage()
 		{
-			using(var server = new FakePop3Server(AlternativeMail))
+			const string singlePart = "From: ann@example.com\r\nContent-Type: text/plain; charset=iso-8859-1\r\n" +
+				"Content-Transfer-Encoding: quoted-printable\r\n\r\nCaf=E9 at =\r\nnine.\r\n";
+			using(var server = new FakePop3Server(AlternativeMail, singlePart))
 			{
 				var pop = LoggedIn(server);
 
@@ -163,7 +165,9 @@ namespace ObsaNia.POP3.Tests
 				Assert.Empty(head.Attachments);
 
 				EmailMessage mail = pop.GetMessage(1, false);
+				EmailMessage single = pop.GetMessage(2, false);
 				pop.Close();
+				Assert.Equal("Café at nine.\r\n", ((Attachment)single.Attachments[0]).TextBody);
 				Assert.Equal("Ann Smith <ann@example.com>", mail.From);
 				Assert.Equal("jo@example.com", mail.To);
 				Assert.Equal("bo@example.com", mail.CC);

@@ -16,7 +16,7 @@ Public Class ReceiveTests
     Private Const EL_COLS As String = "ELID,EmployeeID,ProjectID,ExpID,ELDescription,ELCost,ELMarkup,ELBillable,ELChgAmt,ELMemo,ELBilled,ELDate,TransactionID,ELUnits,TransNumOld,ELMemoFlag,ELPosted,ELFlag1,ELFlag2,ELFlag3,ELTax1,ELTax2,ELTax3,ELTaxFlag,Reimbursable,ELPaid,isSub,QBLinkID,ApprovedBy,ApprovalStatus,WUD,ShowMemoOnInvoice,ShowMemoOnJournal,LineNumber,CreatedOn,ELXtra,Other1,Other2,Other3"
 
     ' A database with one client, project, employee, activity and expense code, three time entries
-    ' and two expense entries.
+    ' (the second without a bill status) and two expense entries.
     Private Shared ReadOnly EntryRows() As String = {
         "INSERT INTO Employee (EmployeeID, EmpFName, EmpLName) VALUES ('E1', 'Ann', 'Lee');",
         "INSERT INTO Client (ClientID, ClientCompany) VALUES ('C1', 'Acme');",
@@ -24,7 +24,7 @@ Public Class ReceiveTests
         "INSERT INTO Activity (ActivityID, ActivityCode) VALUES ('A1', 'A1');",
         "INSERT INTO Expense (ExpID, ExpCode) VALUES ('X1', 'X1');",
         "INSERT INTO TimeEntry VALUES ('3f2504e0-4f89-11d3-9a0c-0305e82c3301','E1','P1','A1',2.5,'Survey','2009-05-04 00:00:00',-1,80.5,1,'memo one','T7',40,0,'N1','Bridge',0,-1,0,-1,0,0,1.5,0,0,-1,2.5,0,'2009-05-04 08:00:00','2009-05-04 10:30:00',0,'Q1','Boss',2,'W',-1,0,3,'2009-05-05 09:00:00','o1','o2','o3',NULL,NULL,NULL,NULL,NULL);",
-        "INSERT INTO TimeEntry (TEID, EmployeeID, ProjectID, ActivityID, TEHours, TEDescription, TEDate, TEBillStatus) VALUES ('3f2504e0-4f89-11d3-9a0c-0305e82c3302','E1','P1','A1',1,'Draw','2009-05-06 00:00:00',0);",
+        "INSERT INTO TimeEntry (TEID, EmployeeID, ProjectID, ActivityID, TEHours, TEDescription, TEDate) VALUES ('3f2504e0-4f89-11d3-9a0c-0305e82c3302','E1','P1','A1',1,'Draw','2009-05-06 00:00:00');",
         "INSERT INTO TimeEntry (TEID, EmployeeID, ProjectID, ActivityID, TEHours, TEDescription, TEDate, TEBillStatus) VALUES ('3f2504e0-4f89-11d3-9a0c-0305e82c3303','E1','P1','A1',3,'Plan','2009-05-07 00:00:00',0);",
         "INSERT INTO ExpenseLog (" & EL_COLS & ") VALUES ('7c9e6679-7425-40de-944b-e07fc1f90ae1','E1','P1','X1','Taxi',12.5,10,-1,13.75,'fare',0,'2009-05-04 00:00:00','T8',1,'N2',-1,0,-1,0,0,0,0,0,0,-1,0,0,'Q2','Boss',1,'W',0,-1,4,'2009-05-05 09:00:00','x','e1','e2','e3');",
         "INSERT INTO ExpenseLog (ELID, EmployeeID, ProjectID, ExpID, ELDescription, ELCost, ELUnits, ELDate) VALUES ('7c9e6679-7425-40de-944b-e07fc1f90ae2','E1','P1','X1','Meal',20,2,'2009-05-06 00:00:00');"}
