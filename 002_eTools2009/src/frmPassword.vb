@@ -30,7 +30,7 @@ Public Class frmPassword
     ' user takes a seat, which gf_UserLog refuses when all paid seats are taken.
     Private Sub cmdOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdOK.Click
         Dim ls_UserID As String = txtUserID.Text.Trim
-        If Not checkLogin(ls_UserID, txtPassword.Text) Then
+        If ls_UserID = "" OrElse Not checkLogin(ls_UserID, txtPassword.Text) Then
             MessageBox.Show("Invalid User ID or Password!", "eTools Login", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             txtPassword.Text = ""
             txtPassword.Focus()

@@ -2,7 +2,11 @@ Public Class frmsplash
     Inherits System.Windows.Forms.Form
 
     ' The start-up splash (mdlGMain's objSplash, progress in pbar) and the About box, which hides
-    ' pbar and lblProgress and shows cmdClose.
+    ' pbar and lblProgress and shows cmdClose. Both show the program's name, version and company.
+    Private Sub frmsplash_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        lblAbout.Text = Application.ProductName & " Version " & gs_Version & vbCrLf & gs_CoName
+    End Sub
+
     Private Sub cmdClose_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdClose.Click
         Close()
     End Sub
@@ -13,15 +17,24 @@ Public Class frmsplash
         InitializeComponent()
     End Sub
 
+    Friend WithEvents lblAbout As System.Windows.Forms.Label
     Friend WithEvents pbar As System.Windows.Forms.ProgressBar
     Friend WithEvents lblProgress As System.Windows.Forms.Label
     Friend WithEvents cmdClose As System.Windows.Forms.Button
 
     <System.Diagnostics.DebuggerStepThrough()> Private Sub InitializeComponent()
+        Me.lblAbout = New System.Windows.Forms.Label
         Me.pbar = New System.Windows.Forms.ProgressBar
         Me.lblProgress = New System.Windows.Forms.Label
         Me.cmdClose = New System.Windows.Forms.Button
         Me.SuspendLayout()
+        '
+        'lblAbout
+        '
+        Me.lblAbout.Location = New System.Drawing.Point(12, 12)
+        Me.lblAbout.Name = "lblAbout"
+        Me.lblAbout.Size = New System.Drawing.Size(376, 110)
+        Me.lblAbout.TabIndex = 3
         '
         'lblProgress
         '
@@ -54,6 +67,7 @@ Public Class frmsplash
         Me.Controls.Add(Me.cmdClose)
         Me.Controls.Add(Me.pbar)
         Me.Controls.Add(Me.lblProgress)
+        Me.Controls.Add(Me.lblAbout)
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedSingle
         Me.ControlBox = False
         Me.Name = "frmsplash"

@@ -1306,8 +1306,8 @@ Exit_Here:
             Minor = FileVersionInfo.GetVersionInfo(System.Reflection.Assembly.GetExecutingAssembly.Location).FileMinorPart
             Build = FileVersionInfo.GetVersionInfo(System.Reflection.Assembly.GetExecutingAssembly.Location).FileBuildPart
 
-            'Check if the Major is bigger
-            If CInt(Update_Major) >= CInt(Major) And CInt(Update_Minor) >= CInt(Minor) And CInt(Update_Rev) > CInt(Build) Then
+            'Check if the update's version is bigger
+            If New Version(CInt(Update_Major), CInt(Update_Minor), CInt(Update_Rev)) > New Version(CInt(Major), CInt(Minor), CInt(Build)) Then
                 'First check to see all those cases when there should be no download
                 If Sig_Bug_Fixes <> "1" Then
                     tempstr = ""
@@ -1333,7 +1333,7 @@ Exit_Here:
                         gs_RTFstring &= "\viewkind4\uc1\pard\b\fs24 There is a free eTools Update available. \b0\fs20 We recommend "
                         gs_RTFstring &= "that you download it now. Updates are provided to you via Internet by BRINOMEX Software Inc., "
                         gs_RTFstring &= "based on the most requested features and known problems.\par"
-                        gs_RTFstring &= "\par"
+                        gs_RTFstring &= "\par "
                         gs_RTFstring &= "Your Current Version is\b\fs24  \fs20 " & strCurr & "\par"
                         gs_RTFstring &= "\fs24 Upgrade Version available = " & strNew & "\b0\i\f1\par"
                         gs_RTFstring &= "\b\i0\f0\par"

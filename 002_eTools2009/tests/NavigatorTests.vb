@@ -18,6 +18,7 @@ Public Class NavigatorTests
     ' navigator as Application.Run shows and activates it.
     Private Shared Function Open(ByVal ParamArray rows() As String) As frmNavigator
         OpenCurrent(rows)
+        gs_Version = FileVersionInfo.GetVersionInfo(GetType(frmNavigator).Assembly.Location).FileVersion
         gs_SecurityOn = isSecurityOn()
         gp_GetCompanyInfo()
         gf_CheckLicensing(cnGlobal, gs_CoName, "ET09", "eTools", "2009V100")
@@ -85,17 +86,20 @@ Public Class NavigatorTests
 
     <Fact>
     Public Sub LogInTakesASeatAndExitGivesItBack()
-        Dim logins As New Queue(Of String)({"JDOE", "pw1", "SUPERVISOR", "wrong", "SUPERVISOR", "boss"})
+        Dim logins As New Queue(Of String)({"", "", "JDOE", "pw1", "SUPERVISOR", "wrong", "SUPERVISOR", "boss"})
         Using d As New Dialogs(DialogResult.OK, DialogResult.Yes)
             d.OnModal = Sub(f) LogIn(f, logins)
             Dim nav As frmNavigator = Open(Company, Security("SUPERVISOR", "boss", "1"), Security("JDOE", "pw1", "0"))
+            ' An empty user ID is refused; the program goes on to the next try.
+            Assert.Equal({"Invalid User ID or Password!"}, d.Messages)
+            Assert.False(nav.IsDisposed)
             Assert.True(gb_Success)
             Assert.Equal("JDOE", gs_UserID)
             Assert.Equal("JDOE|ET09E", Query("SELECT EmployeeID, Misc1 FROM BQUsers;"))
 
             ' Another user on this computer takes its seat.
             Click(nav, "&File", "Login ...")
-            Assert.Equal({"Invalid User ID or Password!"}, d.Messages)
+            Assert.Equal({"Invalid User ID or Password!", "Invalid User ID or Password!"}, d.Messages)
             Assert.Equal("SUPERVISOR", gs_UserID)
             Assert.Equal("SUPERVISOR", Query("SELECT EmployeeID FROM BQUsers;"))
 
@@ -103,7 +107,7 @@ Public Class NavigatorTests
             gf_SaveRegSetting("ET100", "FrmStartUp", "DOWNLOAD_NEVER", "TRUE")
             nav.Left = 37
             Click(nav, "&File", "E&xit")
-            Assert.Equal("Are you sure you want to exit eTools?", d.Messages(1))
+            Assert.Equal("Are you sure you want to exit eTools?", d.Messages(2))
             Assert.True(nav.IsDisposed)
             Assert.Equal("", Query("SELECT * FROM BQUsers;"))
             Assert.Equal("37", gf_GetRegSetting("ET100", "frmNavigator", "Left"))
@@ -206,7 +210,7 @@ Public Class NavigatorTests
         File.WriteAllText(Path.Combine(dir, "eToolsUpdate.exe"), "updater")
         Dim v As FileVersionInfo = FileVersionInfo.GetVersionInfo(GetType(frmNavigator).Assembly.Location)
         File.WriteAllText(Path.Combine(dir, "eTools2009Updates.txt"), String.Join(vbCrLf,
-            "Major", v.FileMajorPart, "Minor", v.FileMinorPart, "Revision", v.FileBuildPart + 1, "Path", "", "Significant", "0",
+            "Major", v.FileMajorPart + 1, "Minor", "0", "Revision", "0", "Path", "", "Significant", "0",
             "Download", "1", "Info", "", "Subject", "", "Log", "", "Body", "Faster start.", "Body2", "", "Body3", ""))
         gf_SaveRegSetting("ET100", "GENERAL", "RunUpdate", "0")
         Dim notice As String = Nothing
@@ -223,7 +227,8 @@ Public Class NavigatorTests
             tmr.Start()
             gp_GetUpdates(True)
             tmr.Stop()
-            Assert.Contains("Upgrade Version available = " & v.FileMajorPart & "." & v.FileMinorPart & "." & (v.FileBuildPart + 1), notice)
+            Assert.Contains("Your Current Version is " & v.FileMajorPart & "." & v.FileMinorPart & "." & v.FileBuildPart, notice)
+            Assert.Contains("Upgrade Version available = " & (v.FileMajorPart + 1) & ".0.0", notice)
             Assert.Contains("Faster start.", notice)
             Assert.Equal("0", gf_GetRegSetting("ET100", "GENERAL", "RunUpdate"))
 
@@ -238,6 +243,7 @@ Public Class NavigatorTests
                 Dim about As frmsplash = Application.OpenForms.OfType(Of frmsplash)().Single()
                 Assert.True(about.cmdClose.Visible)
                 Assert.False(about.pbar.Visible)
+                Assert.Contains(" Version " & v.FileVersion & vbCrLf & "Test Co", about.lblAbout.Text)
                 about.cmdClose.PerformClick()
                 nav.Dispose()
             End Using
