@@ -389,6 +389,7 @@ EventExitSub:
                         gp_WritetoReg("software\BRINOMEX\" & gs_BQKey, "Database", gs_DBDir & "")
                         cnGlobal.Close()
                         gf_checkversion2(gs_DBDir, "")
+                        gp_GetCompanyInfo()
                         sDataBase = gs_DBDir
                         gs_TempDBDir = gs_DBDir
                     Else
@@ -471,6 +472,13 @@ fp_OpenDBExit:
         Dim fSSDB As New frmSSDB
         fSSDB.fromOpen = True
         Dim sOrigDb As String
+        ' The stored settings that frmSSDB and the lines below overwrite, put back on refusal.
+        Dim sRegKeys() As String = {"UseWinAuth", "DataSource", "DataProvider", "InitialCatalog", "SQLsaID", "SQLsaPwd"}
+        Dim sOrigReg(sRegKeys.Length - 1) As String
+        Dim i As Integer
+        For i = 0 To sRegKeys.Length - 1
+            sOrigReg(i) = gf_GetfromReg("Software\BRINOMEX\" & gs_BQKey, sRegKeys(i))
+        Next
         Try
             fSSDB.ShowDialog()
         Catch ex As Exception
@@ -495,9 +503,15 @@ fp_OpenDBExit:
             gs_DataProvider = "SQL"
             verNum = ValidateDataFile(fSSDB.DataFileNameName)
             sOrigDb = gs_DBDir
-            ' On 0 the function returns before logoff and the password dialog, but the registry
-            ' values above stay written.
+            ' On 0 the earlier settings are written back and the earlier database is reopened as at
+            ' start-up; the function returns before logoff and the password dialog.
             If verNum = 0 Then
+                For i = 0 To sRegKeys.Length - 1
+                    gp_WritetoReg("Software\BRINOMEX\" & gs_BQKey, sRegKeys(i), sOrigReg(i))
+                Next
+                cnGlobal.Close()
+                gp_GetDBInfo("REG")
+                gp_GetCompanyInfo()
                 Exit Function
             End If
             If gs_ConnectString <> "" Then

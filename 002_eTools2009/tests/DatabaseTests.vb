@@ -12,7 +12,7 @@ Public Class DatabaseTests
 
     <Fact>
     Public Sub StandardDatabaseIsCheckedRefusedByTheLicenceAndTheCurrentOneStays()
-        Dim chosen As String = MakeDatabase()
+        Dim chosen As String = MakeDatabase("INSERT INTO Company (CoName) VALUES ('New Co');")
         Dim current As String = OpenCurrent("INSERT INTO Company (CoName) VALUES ('Old Co');",
                                             "INSERT INTO CustomLabel VALUES ('Employee', 'CAPTION', 'Staff');")
         Dim loginAsked As Boolean
@@ -32,6 +32,7 @@ Public Class DatabaseTests
         Assert.Equal(current, frmNavigator.DefInstance.StatusStrip1.Items(0).Text)
         Assert.Equal("Staff", gs_Employee_CusLabels(0))
         Assert.Equal("Old Co", gf_ExecuteQueryScalar("SELECT CoName FROM Company"))
+        Assert.Equal("Old Co", gs_CoName)
     End Sub
 
     ' Whether another file is asked for first depends on whether cnGlobal is still open (its
@@ -70,34 +71,48 @@ Public Class DatabaseTests
         End Using
     End Sub
 
+    ' After the refusal the current database, desktop file or catalog, is open and stored again.
     <Fact>
-    Public Sub EnterpriseDatabaseIsListedCheckedAndStoredThenRefusedByTheLicence()
+    Public Sub EnterpriseDatabaseIsListedCheckedThenRefusedByTheLicenceAndTheCurrentOneStays()
         MakeCatalog("etools_a_ok", "INSERT INTO Company (CoName) VALUES ('SQL Co');")
         MakeCatalog("etools_a_nobqs", "DROP TABLE BQSTable;")
-        OpenCurrent()
-        Dim listed As String() = Nothing
-        Using d As New Dialogs()
-            d.OnModal = Sub(m As Form)
-                            Dim f As frmSSDB = CType(m, frmSSDB)
-                            f.chkUseWinAuth.Checked = True
-                            f.cmbServerName.Text = "localhost"
-                            f.txtUserID.Text = "root"
-                            f.cmbDatabaseName.DroppedDown = True
-                            listed = f.cmbDatabaseName.Items.Cast(Of String).ToArray()
-                            f.cmbDatabaseName.DroppedDown = False
-                            f.cmbDatabaseName.Text = "etools_a_ok"
-                            f.cmdOK.PerformClick()
-                        End Sub
-            gp_SelectDatabase("SQL")
-            Assert.Equal(LICENCE, d.Messages.Last())
-        End Using
-        Assert.Contains("etools_a_ok", listed)
-        Assert.DoesNotContain("etools_a_nobqs", listed)
-        Assert.Equal("SQL", gf_GetfromReg(REG_DB, "DataProvider"))
-        Assert.Equal("etools_a_ok", gf_GetfromReg(REG_DB, "InitialCatalog"))
-        Assert.Equal("SQL Co", gs_CoName)
+        MakeCatalog("etools_a_old", "INSERT INTO Company (CoName) VALUES ('Old Co');")
+        Dim keys As String() = {"Database", "DataProvider", "DataSource", "InitialCatalog", "SQLsaID", "SQLsaPwd"}
+        For Each provider As String In {"JET", "SQL"}
+            OpenCurrent("INSERT INTO Company (CoName) VALUES ('Old Co');")
+            gp_WritetoReg(REG_DB, "DataProvider", provider)
+            gp_WritetoReg(REG_DB, "DataSource", "(local)")
+            gp_WritetoReg(REG_DB, "InitialCatalog", "etools_a_old")
+            gp_WritetoReg(REG_DB, "SQLsaID", "kept")
+            gp_WritetoReg(REG_DB, "SQLsaPwd", "kept")
+            gp_WritetoReg(REG_DB, "UseWinAuth", "1")
+            cnGlobal.Close()
+            gp_GetDBInfo("REG")
+            Dim stored As String() = keys.Select(Function(k) gf_GetfromReg(REG_DB, k)).ToArray()
+            Dim listed As String() = Nothing
+            Using d As New Dialogs()
+                d.OnModal = Sub(m As Form)
+                                Dim f As frmSSDB = CType(m, frmSSDB)
+                                f.chkUseWinAuth.Checked = True
+                                f.cmbServerName.Text = "localhost"
+                                f.txtUserID.Text = "root"
+                                f.cmbDatabaseName.DroppedDown = True
+                                listed = f.cmbDatabaseName.Items.Cast(Of String).ToArray()
+                                f.cmbDatabaseName.DroppedDown = False
+                                f.cmbDatabaseName.Text = "etools_a_ok"
+                                f.cmdOK.PerformClick()
+                            End Sub
+                gp_SelectDatabase("SQL")
+                Assert.Equal(LICENCE, d.Messages.Last())
+            End Using
+            Assert.Contains("etools_a_ok", listed)
+            Assert.DoesNotContain("etools_a_nobqs", listed)
+            Assert.Equal(stored, keys.Select(Function(k) gf_GetfromReg(REG_DB, k)).ToArray())
+            Assert.Equal("Old Co", gf_ExecuteQueryScalar("SELECT CoName FROM Company"))
+            Assert.Equal("Old Co", gs_CoName)
+        Next
         cnGlobal.Close()
-        MariaDb("DROP DATABASE etools_a_ok; DROP DATABASE etools_a_nobqs;")
+        MariaDb("DROP DATABASE etools_a_ok; DROP DATABASE etools_a_nobqs; DROP DATABASE etools_a_old;")
     End Sub
 
     ' A catalog of another version is refused and the dialog stays; Cancel then stores nothing.
