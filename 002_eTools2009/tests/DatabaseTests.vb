@@ -71,6 +71,17 @@ Public Class DatabaseTests
         End Using
     End Sub
 
+    ' Stores the catalog as the server settings with the given provider in use, and opens the
+    ' stored database as Sub main does.
+    Private Shared Sub StoreCatalog(ByVal catalog As String, ByVal provider As String)
+        gp_WritetoReg(REG_DB, "DataProvider", provider)
+        gp_WritetoReg(REG_DB, "DataSource", "(local)")
+        gp_WritetoReg(REG_DB, "InitialCatalog", catalog)
+        gp_WritetoReg(REG_DB, "UseWinAuth", "1")
+        cnGlobal.Close()
+        gp_GetDBInfo("REG")
+    End Sub
+
     ' After the refusal the current database, desktop file or catalog, is open and stored again.
     <Fact>
     Public Sub EnterpriseDatabaseIsListedCheckedThenRefusedByTheLicenceAndTheCurrentOneStays()
@@ -80,14 +91,9 @@ Public Class DatabaseTests
         Dim keys As String() = {"Database", "DataProvider", "DataSource", "InitialCatalog", "SQLsaID", "SQLsaPwd"}
         For Each provider As String In {"JET", "SQL"}
             OpenCurrent("INSERT INTO Company (CoName) VALUES ('Old Co');")
-            gp_WritetoReg(REG_DB, "DataProvider", provider)
-            gp_WritetoReg(REG_DB, "DataSource", "(local)")
-            gp_WritetoReg(REG_DB, "InitialCatalog", "etools_a_old")
             gp_WritetoReg(REG_DB, "SQLsaID", "kept")
             gp_WritetoReg(REG_DB, "SQLsaPwd", "kept")
-            gp_WritetoReg(REG_DB, "UseWinAuth", "1")
-            cnGlobal.Close()
-            gp_GetDBInfo("REG")
+            StoreCatalog("etools_a_old", provider)
             Dim stored As String() = keys.Select(Function(k) gf_GetfromReg(REG_DB, k)).ToArray()
             Dim listed As String() = Nothing
             Using d As New Dialogs()
@@ -160,12 +166,7 @@ Public Class DatabaseTests
         For Each provider As String In {"JET", "SQL"}
             OpenCurrent(rows)
             If provider = "SQL" Then
-                gp_WritetoReg(REG_DB, "DataProvider", "SQL")
-                gp_WritetoReg(REG_DB, "DataSource", "(local)")
-                gp_WritetoReg(REG_DB, "InitialCatalog", "etools_a_te")
-                gp_WritetoReg(REG_DB, "UseWinAuth", "1")
-                cnGlobal.Close()
-                gp_GetDBInfo("REG")
+                StoreCatalog("etools_a_te", "SQL")
                 Assert.True(gb_fileOK)
             End If
             Using d As New Dialogs(), f As frmMaintime = frmMaintime.DefInstance
