@@ -176,11 +176,10 @@ Partial Public Class FrmStartUp
                 WzTabcontrol.SelectedTab = WzTabcontrol.Tabs("SendData")
             Case "LicReg"
             Case "SendData"
-                gf_SaveRegSetting("ET100", "frmEmailSettings", "EmailUsing", IIf(optUseMAPI.Checked, "MAPI", "SMTP"))
+                ls_RecMode = IIf(optUseMAPI.Checked, "MAPI", "SMTP")
+                gf_SaveRegSetting("ET100", "frmEmailSettings", "EmailUsing", ls_RecMode)
                 txtSMTPPort.Text = txtSPort.Text
-                ls_RecMode = gf_GetRegSetting("ET100", "frmEmailSettings", "EmailUsing", "")
-                ' Only the exact text "MAPI" selects MAPI; anything else, including an empty
-                ' value, selects SMTP.
+                ' The radio of the stored mode is selected; the SMTP box is enabled for SMTP only.
                 If ls_RecMode = "MAPI" Then
                     optUseMAPI.Checked = True
                     optUseSMTP.Checked = False
@@ -190,8 +189,7 @@ Partial Public Class FrmStartUp
                     optUseSMTP.Checked = True
                     GrSMTP.Enabled = True
                 End If
-                ' The SMTP details load only when the stored mode is "SMTP" in any letter case. An
-                ' empty value selects the SMTP radio but loads none of these fields.
+                ' The stored SMTP details load only in SMTP mode.
                 If ls_RecMode.ToUpper = "SMTP" Then
                     ls_RecMode = gf_GetRegSetting(gs_BQKey, "GENERAL", "txtDBEmailTo", "")
                     If ls_RecMode <> "" Then
@@ -231,7 +229,7 @@ Partial Public Class FrmStartUp
                 optmailno.Enabled = True
 
                 ' The radio buttons tested here are the ones the user left on the SendData tab,
-                ' stored and read back above.
+                ' stored above.
                 If GotoAdvSettings.Checked = True And optUseSMTP.Checked = True Then
                     ls_POPPort = ""
                     ls_POPPort = "Pickup (Uses your local SMTP Server)"
