@@ -29,7 +29,7 @@ Module mdlGDecl
     Public gl_ConnectMode As Integer
     Public gl_ConnectTimeout As Integer
     Public gl_CursorLocation As Integer
-    Public gs_checksplash As Boolean
+    Public gs_checksplash As Boolean = True
 
     'Company and users
     Public gs_CoName As String

@@ -78,8 +78,7 @@ Public Class DatabaseTests
         gp_WritetoReg(REG_DB, "DataSource", "(local)")
         gp_WritetoReg(REG_DB, "InitialCatalog", catalog)
         gp_WritetoReg(REG_DB, "UseWinAuth", "1")
-        cnGlobal.Close()
-        gp_GetDBInfo("REG")
+        OpenStored()
     End Sub
 
     ' After the refusal the current database, desktop file or catalog, is open and stored again.

@@ -8,8 +8,11 @@ Public Class StartUpTests
         cnGlobal.Close()
         gs_BQKey = "ET100"
         gi_askforDatafile = 0
+        objSplash = New frmsplash
+        gs_checksplash = True
 
         gp_GetDBInfo("REG")
+        Assert.True(objSplash.Visible)
         Assert.True(gb_fileOK)
         Assert.Equal(file, gs_DBDir)
         Assert.False(isSecurityOn())
@@ -19,5 +22,6 @@ Public Class StartUpTests
         Dim code As Integer = gf_CheckTimeLock(gs_CoName, "ET09E", "eTools", "2009V100")
         Assert.True(code > 0 AndAlso code <> 999 AndAlso code <> 1000)
         Assert.NotEqual(0, gf_LicKeyCheck60())
+        objSplash.Dispose()
     End Sub
 End Class

@@ -25,11 +25,20 @@ Friend Module TestDb
     ' A database made as MakeDatabase does, opened as Sub main opens it before the licence check.
     Friend Function OpenCurrent(ByVal ParamArray rows() As String) As String
         Dim file As String = MakeDatabase(rows)
-        cnGlobal.Close()
-        gs_BQKey = "ET100"
-        gi_askforDatafile = 0
-        gp_GetDBInfo("REG")
+        OpenStored()
         Assert.True(gb_fileOK)
         Return file
     End Function
+
+    ' Opens the stored database as a new start of Sub main does: gp_GetDBInfo shows a new start-up
+    ' splash, which main disposes before the navigator.
+    Friend Sub OpenStored()
+        cnGlobal.Close()
+        gs_BQKey = "ET100"
+        gi_askforDatafile = 0
+        objSplash = New frmsplash
+        gs_checksplash = True
+        gp_GetDBInfo("REG")
+        objSplash.Dispose()
+    End Sub
 End Module

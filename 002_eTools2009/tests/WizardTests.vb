@@ -86,7 +86,7 @@ Public Class WizardTests
         Assert.Equal("30", gf_GetRegSetting("ET100", "FrmStartUp", "DOWNLOAD_DAILY_MIN"))
         Assert.Equal("pop.example.test", gf_GetRegSetting("ET100", "frmEmailSettings", "POPServer"))
         Assert.Equal(port.ToString(), gf_GetRegSetting("ET100", "frmEmailSettings", "txtSMTPPort"))
-        gp_GetDBInfo("REG")
+        OpenStored()
         Assert.Equal(file, gs_DBDir)
         Assert.Equal("1", gf_ExecuteQueryScalar("SELECT COUNT(EmployeeID) FROM WebUsers WHERE Left(Misc1,4)='ET09'"))
     End Sub
