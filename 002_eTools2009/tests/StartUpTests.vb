@@ -5,13 +5,7 @@ Public Class StartUpTests
     <Fact>
     Public Sub StartUpOpensTheDatabaseAndTheLicenceRefuses()
         Dim file As String = MakeDatabase("INSERT INTO Company (CoName) VALUES ('Test Co');")
-        cnGlobal.Close()
-        gs_BQKey = "ET100"
-        gi_askforDatafile = 0
-        objSplash = New frmsplash
-        gs_checksplash = True
-
-        gp_GetDBInfo("REG")
+        StartStored()
         Assert.True(objSplash.Visible)
         Assert.True(gb_fileOK)
         Assert.Equal(file, gs_DBDir)

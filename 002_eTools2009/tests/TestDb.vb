@@ -30,15 +30,21 @@ Friend Module TestDb
         Return file
     End Function
 
-    ' Opens the stored database as a new start of Sub main does: gp_GetDBInfo shows a new start-up
-    ' splash, which main disposes before the navigator.
+    ' Opens the stored database as a new start of Sub main does, and disposes the splash as main
+    ' does before the navigator.
     Friend Sub OpenStored()
+        StartStored()
+        objSplash.Dispose()
+    End Sub
+
+    ' Opens the stored database as a new start of Sub main does: gp_GetDBInfo shows a new start-up
+    ' splash.
+    Friend Sub StartStored()
         cnGlobal.Close()
         gs_BQKey = "ET100"
         gi_askforDatafile = 0
         objSplash = New frmsplash
         gs_checksplash = True
         gp_GetDBInfo("REG")
-        objSplash.Dispose()
     End Sub
 End Module
