@@ -114,7 +114,10 @@ namespace ObsaNia.POP3
 				}
 				catch (Exception)
 				{
-					break;
+					if (sBoundary.Length == 0)
+					{
+						break;
+					}
 				}
 			}
 			return true;
