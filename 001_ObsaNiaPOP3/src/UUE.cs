@@ -171,6 +171,10 @@ namespace ObsaNia.POP3
 						int dataStart = s.IndexOf("\r\n" , start) + 2;
 
 						int dataEnd = GetDataEnd(s, dataStart);
+						if(dataEnd == -1)
+						{
+							break;
+						}
 
 						UueFile uf = new UueFile();
 					
