@@ -291,10 +291,10 @@ namespace ObsaNia.POP3
 		private static string DecodeIt(string sCharset, string sCmd, string sSubject)
 		{
 			byte[] data;
-			switch(sCmd)
+			switch(sCmd.ToUpper())
 			{
 				case "Q":
-					data = GetByteArray(sSubject, sCharset);
+					data = GetByteArray(sSubject.Replace('_', ' '), sCharset);
 					break;
 				case "B":
 					data = Convert.FromBase64String(sSubject);
