@@ -535,6 +535,12 @@ namespace ObsaNia.POP3
 					// A null line means the connection ended before the terminating "." line.
 					throw new Exception("Response from server is negative");
 				}
+				// A single -ERR status line has no "." terminator after it.
+				if(sb.Length == 0 && buffer.StartsWith("-ERR"))
+				{
+					_lastError = buffer.Replace("-ERR ", "");
+					throw new Exception(_lastError);
+				}
 				last = (buffer == ".");
 				// Unless ManualDotStuffing is set, one leading "." is removed from every line
 				// except the terminator, so "..x" becomes ".x".
