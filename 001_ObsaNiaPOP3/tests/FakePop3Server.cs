@@ -122,6 +122,11 @@ namespace ObsaNia.POP3.Tests
 						Multiline(writer, (end < 0 ? msg : msg.Substring(0, end)) + "\r\n\r\n");
 						break;
 					case "RETR":
+						if(!valid)
+						{
+							writer.WriteLine("-ERR no such message");
+							break;
+						}
 						writer.WriteLine("+OK " + Size(messages[n - 1]) + " octets");
 						Multiline(writer, messages[n - 1]);
 						break;

@@ -166,6 +166,10 @@ namespace ObsaNia.POP3.Tests
 
 				EmailMessage mail = pop.GetMessage(1, false);
 				EmailMessage single = pop.GetMessage(2, false);
+				// a single -ERR line ends the reply; waiting for a "." line would run into the timeout
+				pop.ReceiveTimeout = 10000;
+				Assert.Equal("no such message", Assert.Throws<Exception>(() => pop.GetMessage(9, false)).Message);
+				Assert.Equal("no such message", pop.LastError);
 				pop.Close();
 				Assert.Equal("Café at nine.\r\n", ((Attachment)single.Attachments[0]).TextBody);
 				Assert.Equal("Ann Smith <ann@example.com>", mail.From);
@@ -185,6 +189,7 @@ namespace ObsaNia.POP3.Tests
 
 				EmailMessage parsed = EmailMessage.Parse("Subject: =?utf-8?B?w6l0w6k=?=\r\nFrom: x@example.com\r\n\r\nplain\r\n");
 				Assert.Equal("été", parsed.Subject);
+				Assert.Equal("Time entries -ET", EmailMessage.Parse("Subject: =?utf-8?q?Time_entries?= -ET\r\n\r\nplain\r\n").Subject);
 				Assert.Equal("x@example.com", parsed.GetCustomHeader("From"));
 			}
 		}
@@ -234,12 +239,45 @@ namespace ObsaNia.POP3.Tests
 				Uuencode(el) +
 				"\r\n";
 
-			using(var server = new FakePop3Server(mixed, uuencoded))
+			string brokenPart =
+				"Subject: Two files -ET\r\n" +
+				"Content-Type: multipart/mixed; boundary=b9\r\n" +
+				"\r\n" +
+				"--b9\r\n" +
+				"Content-Type: application/octet-stream; name=bad.te\r\n" +
+				"Content-Transfer-Encoding: base64\r\n" +
+				"\r\n" +
+				"not base64!\r\n" +
+				"--b9\r\n" +
+				"Content-Type: application/octet-stream; name=week2.te\r\n" +
+				"Content-Transfer-Encoding: base64\r\n" +
+				"\r\n" +
+				Base64Lines(el) +
+				"--b9--\r\n";
+			string unterminated =
+				"Subject: Expenses -ET\r\n" +
+				"Content-Type: text/plain\r\n" +
+				"Content-Transfer-Encoding: Uuencode\r\n" +
+				"\r\n" +
+				"begin 666 april.el\r\n" +
+				Uuencode(el).Replace("`\r\nend\r\n", "") +
+				"\r\n";
+
+			using(var server = new FakePop3Server(mixed, uuencoded, brokenPart, unterminated))
 			{
 				var pop = LoggedIn(server);
 				EmailMessage mail = pop.GetMessage(1, false);
 				EmailMessage uu = pop.GetMessage(2, false);
+				EmailMessage broken = pop.GetMessage(3, false);
+				var cut = System.Threading.Tasks.Task.Run(() => pop.GetMessage(4, false));
+				Assert.True(cut.Wait(10000), "a uuencoded block without its end line is read without end");
 				pop.Close();
+
+				// a part that can't be decoded leaves the parts after it
+				var week2 = broken.Attachments.Cast<Attachment>().Single();
+				Assert.Equal("week2.te", week2.FileName);
+				Assert.Equal(el, week2.Data);
+				Assert.DoesNotContain(cut.Result.Attachments.Cast<Attachment>(), a => a.IsFileAttachment);
 
 				Assert.True(mail.IsAnyAttachments);
 				Assert.Equal(3, mail.Attachments.Count);
