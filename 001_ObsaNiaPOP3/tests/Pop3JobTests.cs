@@ -7,8 +7,8 @@ using Xunit;
 namespace ObsaNia.POP3.Tests
 {
 	/// <summary>
-	/// One test per job of the library (L1-L5) behind the licence, against a POP3 dialogue served on
-	/// 127.0.0.1, and the refusal of a caller without a key (L6). The licence state is shared by
+	/// One test per job of the library behind the licence, against a POP3 dialogue served on
+	/// 127.0.0.1, and the refusal of a caller without a key. The licence state is shared by
 	/// the whole library, so these tests run one after another in one class.
 	/// </summary>
 	public class Pop3JobTests : IDisposable
@@ -98,7 +98,7 @@ namespace ObsaNia.POP3.Tests
 		}
 
 		[Fact]
-		public void L1_ConnectAndLogIn()
+		public void ConnectAndLogIn()
 		{
 			using(var server = new FakePop3Server(AlternativeMail))
 			{
@@ -131,7 +131,7 @@ namespace ObsaNia.POP3.Tests
 		}
 
 		[Fact]
-		public void L2_MailboxFacts()
+		public void MailboxFacts()
 		{
 			using(var server = new FakePop3Server(AlternativeMail, "Subject: two\r\n\r\nbody\r\n"))
 			{
@@ -149,7 +149,7 @@ namespace ObsaNia.POP3.Tests
 		}
 
 		[Fact]
-		public void L3_FetchAndReadMessage()
+		public void FetchAndReadMessage()
 		{
 			const string singlePart = "From: ann@example.com\r\nContent-Type: text/plain; charset=iso-8859-1\r\n" +
 				"Content-Transfer-Encoding: quoted-printable\r\n\r\nCaf=E9 at =\r\nnine.\r\n";
@@ -195,7 +195,7 @@ namespace ObsaNia.POP3.Tests
 		}
 
 		[Fact]
-		public void L4_Attachments()
+		public void Attachments()
 		{
 			byte[] te = FileBytes(700, 3);
 			byte[] first = FileBytes(300, 5), second = FileBytes(50, 11);
@@ -305,7 +305,7 @@ namespace ObsaNia.POP3.Tests
 		}
 
 		[Fact]
-		public void L5_DeleteAndClose()
+		public void DeleteAndClose()
 		{
 			using(var server = new FakePop3Server(AlternativeMail, "Subject: two\r\n\r\nbody\r\n"))
 			{
@@ -323,7 +323,7 @@ namespace ObsaNia.POP3.Tests
 		}
 
 		[Fact]
-		public void L6_CallerWithoutKeyIsRefused()
+		public void CallerWithoutKeyIsRefused()
 		{
 			Licence.Off();
 			using(var server = new FakePop3Server(AlternativeMail))

@@ -3,7 +3,7 @@ Imports System.Linq
 Imports System.Threading.Tasks
 
 ''' <summary>
-''' P3 (File › Select … Standard Database), P4 (File › Select … Enterprise Database, frmSSDB) and
+''' File › Select … Standard Database, File › Select … Enterprise Database (frmSSDB) and
 ''' the OleDb stand-in's two back ends, through the program's own code behind the licence check.
 ''' </summary>
 Public Class DatabaseTests

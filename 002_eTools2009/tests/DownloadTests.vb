@@ -9,7 +9,7 @@ Imports System.Threading
 Imports ObsaNia.POP3
 
 ''' <summary>
-''' P12: gp_DownLoadMail, started as the menu starts it (ReceiveData("Download")), against a mailbox
+''' gp_DownLoadMail, started as the menu starts it (ReceiveData("Download")), against a mailbox
 ''' that the test serves on 127.0.0.1 with the settings that frmEmailSettings stores.
 ''' </summary>
 Public Class DownloadTests

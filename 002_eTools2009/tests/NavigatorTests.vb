@@ -3,7 +3,7 @@ Imports System.Linq
 Imports System.Reflection
 
 ''' <summary>
-''' P5–P7, P17–P22: the navigator's File, Options and Help jobs, behind the licence check.
+''' The navigator's File, Options and Help jobs, behind the licence check.
 ''' </summary>
 Public Class NavigatorTests
     Private Const Company As String = "INSERT INTO Company (CoName) VALUES ('Test Co');"

@@ -2,7 +2,7 @@ Imports System.Diagnostics
 Imports System.Reflection
 
 ''' <summary>
-''' P13-P16: files written by the program's send code with "Email Later" are selected in the
+''' Files written by the program's send code with "Email Later" are selected in the
 ''' Receive window (frmeToolsReceive) and received with its Receive button into a database, as the
 ''' Rules tab says; the window's file list, Delete, and its stored settings and rules.
 ''' </summary>

@@ -4,7 +4,7 @@ Imports Infragistics.Win.UltraWinGrid
 Imports Infragistics.Win.UltraWinToolbars
 
 ''' <summary>
-''' P10: Send Data › Employees … Terms, through the navigator's menu, frmMainUpdate's tabs, Refresh,
+''' Send Data › Employees … Terms, through the navigator's menu, frmMainUpdate's tabs, Refresh,
 ''' View (frmViewGrid) and Send, to the .ot file saved ("Email Later") or mailed; Close.
 ''' </summary>
 Public Class SendOtherTests

@@ -1,5 +1,5 @@
 ''' <summary>
-''' P1: Sub main's start-up path up to the licence check, against a database made from schema.sql.
+''' Sub main's start-up path up to the licence check, against a database made from schema.sql.
 ''' </summary>
 Public Class StartUpTests
     <Fact>

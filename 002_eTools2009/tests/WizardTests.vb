@@ -6,7 +6,7 @@ Imports System.Threading.Tasks
 Imports Microsoft.Win32
 
 ''' <summary>
-''' P2: the set-up wizard (FrmStartUp) on its first run, step by step through its own buttons.
+''' The set-up wizard (FrmStartUp) on its first run, step by step through its own buttons.
 ''' </summary>
 Public Class WizardTests
     ' Sub main's state before the wizard: no stored settings, no database opened yet.
@@ -105,7 +105,7 @@ Public Class WizardTests
         End Using
     End Sub
 
-    ' P4's wizard step: the catalogs of the server that hold BQSTable; the chosen one is opened.
+    ' The wizard's SQL step: the catalogs of the server that hold BQSTable; the chosen one is opened.
     ' Then the mail sending mode left as shown (MAPI) is the one stored.
     <Fact>
     Public Sub WizardSqlStepListsTheCatalogsWithBQSTableAndOpensTheChosenOne()
