@@ -298,7 +298,7 @@ namespace ObsaNia.POP3.Tests
 				Assert.Equal(second, File.ReadAllBytes(Path.Combine(dir, "codes.ot")));
 
 				Assert.True(uu.IsAnyAttachments);
-				var uuFile = (Attachment)uu.Attachments.Cast<Attachment>().Single(a => a.IsFileAttachment);
+				var uuFile = uu.Attachments.Cast<Attachment>().Single(a => a.IsFileAttachment);
 				Assert.Equal("march.el", uuFile.FileName);
 				Assert.Equal(el, uuFile.Data);
 			}
