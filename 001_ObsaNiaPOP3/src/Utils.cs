@@ -288,19 +288,19 @@ namespace ObsaNia.POP3
 			}
 		}
 
-		private static string DecodeIt(string sCharset, string sCmd, string sSubject)
+		private static string DecodeIt(string sCharset, string sEncoding, string sEncodedText)
 		{
 			byte[] data;
-			switch(sCmd.ToUpper())
+			switch(sEncoding.ToUpper())
 			{
 				case "Q":
-					data = GetByteArray(sSubject.Replace('_', ' '), sCharset);
+					data = GetByteArray(sEncodedText.Replace('_', ' '), sCharset);
 					break;
 				case "B":
-					data = Convert.FromBase64String(sSubject);
+					data = Convert.FromBase64String(sEncodedText);
 					break;
 				default:
-					return sSubject;
+					return sEncodedText;
 			}
 
 			string data2;

@@ -24,7 +24,7 @@ namespace ObsaNia.POP3
 
 		// POP3 Server info
 		private string _response = "";		// response from server to process
-		private string _APOPHash = "";		// APOP timestamp from the server greeting
+		private string _APOPTimestamp = "";		// APOP timestamp from the server greeting
 		private string _lastError = "";		// last error message if any from the server
 
 		// POP3 Server info
@@ -209,16 +209,16 @@ namespace ObsaNia.POP3
 		public bool SecureLogin()
 		{
 			// send APOP command to server
-			internalSend("APOP " + _user + " " + Utils.HashAPOPLogin(_APOPHash + _password));
+			internalSend("APOP " + _user + " " + Utils.HashAPOPLogin(_APOPTimestamp + _password));
 			// get a responce
 			string buffer = GetLine();
-			// The digest is built from _APOPHash, which stays empty when the greeting had no <...>
+			// The digest is built from _APOPTimestamp, which stays empty when the greeting had no <...>
 			// timestamp, so check IsAPOPSupported before calling this.
 			if(buffer.StartsWith("-ERR"))
 			{
 				if(_user.IndexOf("@") > 0)
 				{									
-					internalSend("APOP " + _user.Remove(_user.IndexOf("@")) + " " + Utils.HashAPOPLogin(_APOPHash + _password));
+					internalSend("APOP " + _user.Remove(_user.IndexOf("@")) + " " + Utils.HashAPOPLogin(_APOPTimestamp + _password));
 					// get a responce
 					buffer = GetLine();
 
@@ -480,10 +480,10 @@ namespace ObsaNia.POP3
 			{
 				// The last <...> pair is kept with its brackets, which are part of the text hashed
 				// for APOP; "+OK hi <a@b>" gives "<a@b>".
-				_APOPHash = buffer.Substring(buffer.LastIndexOf("<"), buffer.LastIndexOf(">") - buffer.LastIndexOf("<") + 1);
+				_APOPTimestamp = buffer.Substring(buffer.LastIndexOf("<"), buffer.LastIndexOf(">") - buffer.LastIndexOf("<") + 1);
 			}
 
-			_isAPOPSupported = _APOPHash.Length > 0;
+			_isAPOPSupported = _APOPTimestamp.Length > 0;
 		}
 
 		/// <summary>
