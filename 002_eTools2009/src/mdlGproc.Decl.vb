@@ -26,7 +26,7 @@ Partial Module mdlGproc
             regKey.Close()
         End If
         If value Is Nothing Then
-            Return CStr(sDefault & "")
+            Return sDefault & ""
         End If
         Return CStr(value)
     End Function
@@ -37,7 +37,7 @@ Partial Module mdlGproc
     Public Sub gf_SaveRegSetting(ByVal appName As String, ByVal section As String, ByVal key As String, ByVal setting As Object)
         Dim regKey As Microsoft.Win32.RegistryKey
         regKey = Microsoft.Win32.Registry.CurrentUser.CreateSubKey(REG_SETTINGS_ROOT & appName & "\" & section)
-        regKey.SetValue(fp_RegValueName(regKey, key), CStr(setting & ""))
+        regKey.SetValue(fp_RegValueName(regKey, key), setting & "")
         regKey.Close()
     End Sub
 
