@@ -12,9 +12,9 @@ Partial Public Class FrmStartUp
     ''' </summary>
     Private Sub btnNext_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles btnNext.Click
         Dim ls_MsgText As String
-        Dim ls_RecMode As String
-        Dim ls_AuthMethod As String
-        Dim ls_POPPort As String
+        Dim ls_SendSetting As String
+        Dim ls_POPSetting As String
+        Dim ls_ToolTip As String
         Dim lvalue As String
         Dim ls_downloadFile As String
         Dim ls_DBName As String
@@ -176,11 +176,11 @@ Partial Public Class FrmStartUp
                 WzTabcontrol.SelectedTab = WzTabcontrol.Tabs("SendData")
             Case "LicReg"
             Case "SendData"
-                ls_RecMode = IIf(optUseMAPI.Checked, "MAPI", "SMTP")
-                gf_SaveRegSetting("ET100", "frmEmailSettings", "EmailUsing", ls_RecMode)
+                ls_SendSetting = IIf(optUseMAPI.Checked, "MAPI", "SMTP")
+                gf_SaveRegSetting("ET100", "frmEmailSettings", "EmailUsing", ls_SendSetting)
                 txtSMTPPort.Text = txtSPort.Text
                 ' The radio of the stored mode is selected; the SMTP box is enabled for SMTP only.
-                If ls_RecMode = "MAPI" Then
+                If ls_SendSetting = "MAPI" Then
                     optUseMAPI.Checked = True
                     optUseSMTP.Checked = False
                     GrSMTP.Enabled = False
@@ -190,38 +190,38 @@ Partial Public Class FrmStartUp
                     GrSMTP.Enabled = True
                 End If
                 ' The stored SMTP details load only in SMTP mode.
-                If ls_RecMode.ToUpper = "SMTP" Then
-                    ls_RecMode = gf_GetRegSetting(gs_BQKey, "GENERAL", "txtDBEmailTo", "")
-                    If ls_RecMode <> "" Then
-                        txtDBEmailTo.Text = ls_RecMode
+                If ls_SendSetting.ToUpper = "SMTP" Then
+                    ls_SendSetting = gf_GetRegSetting(gs_BQKey, "GENERAL", "txtDBEmailTo", "")
+                    If ls_SendSetting <> "" Then
+                        txtDBEmailTo.Text = ls_SendSetting
                     End If
-                    ls_RecMode = gf_GetRegSetting("ET100", "frmEmailSettings", "Authentication", "")
-                    If ls_RecMode <> "" Then
-                        cmbAuthenticate.Text = ls_RecMode
+                    ls_SendSetting = gf_GetRegSetting("ET100", "frmEmailSettings", "Authentication", "")
+                    If ls_SendSetting <> "" Then
+                        cmbAuthenticate.Text = ls_SendSetting
                     End If
-                    ls_RecMode = gf_GetRegSetting("ET100", "frmEmailSettings", "DeliveryMethod", "")
-                    If ls_RecMode <> "" Then
-                        cmbDelivery.Text = ls_RecMode
+                    ls_SendSetting = gf_GetRegSetting("ET100", "frmEmailSettings", "DeliveryMethod", "")
+                    If ls_SendSetting <> "" Then
+                        cmbDelivery.Text = ls_SendSetting
                         ' The pickup directory loads only when the delivery text, trimmed, matches
                         ' exactly, and it is assigned even when empty.
                         If cmbDelivery.Text.Trim = "Specified Pickup Directory" Then
                             txtDirName.Enabled = True
                             cmdPickDir.Enabled = True
-                            ls_RecMode = gf_GetRegSetting("ET100", "frmEmailSettings", "PickupDirectory", "")
-                            txtDirName.Text = ls_RecMode
+                            ls_SendSetting = gf_GetRegSetting("ET100", "frmEmailSettings", "PickupDirectory", "")
+                            txtDirName.Text = ls_SendSetting
                         End If
                     End If
-                    ls_RecMode = gf_GetRegSetting(gs_BQKey, "frmEmailSettings", "Authenticate", "")
-                    If ls_RecMode <> "" Then
-                        chkUseSMTPAuth.Checked = ls_RecMode
+                    ls_SendSetting = gf_GetRegSetting(gs_BQKey, "frmEmailSettings", "Authenticate", "")
+                    If ls_SendSetting <> "" Then
+                        chkUseSMTPAuth.Checked = ls_SendSetting
                     End If
-                    ls_RecMode = gf_GetRegSetting(gs_BQKey, "frmEmailSettings", "UserName", "")
-                    If ls_RecMode <> "" Then
-                        txtSMTPUserName.Text = ls_RecMode
+                    ls_SendSetting = gf_GetRegSetting(gs_BQKey, "frmEmailSettings", "UserName", "")
+                    If ls_SendSetting <> "" Then
+                        txtSMTPUserName.Text = ls_SendSetting
                     End If
-                    ls_RecMode = gf_GetRegSetting(gs_BQKey, "frmEmailSettings", "UserPassword", "")
-                    If ls_RecMode <> "" Then
-                        txtSMTPPassword.Text = DoDecrypt(ls_RecMode)
+                    ls_SendSetting = gf_GetRegSetting(gs_BQKey, "frmEmailSettings", "UserPassword", "")
+                    If ls_SendSetting <> "" Then
+                        txtSMTPPassword.Text = DoDecrypt(ls_SendSetting)
                     End If
                 End If
                 GroupBox1.Enabled = True
@@ -231,15 +231,15 @@ Partial Public Class FrmStartUp
                 ' The radio buttons tested here are the ones the user left on the SendData tab,
                 ' stored above.
                 If GotoAdvSettings.Checked = True And optUseSMTP.Checked = True Then
-                    ls_POPPort = ""
-                    ls_POPPort = "Pickup (Uses your local SMTP Server)"
-                    ls_POPPort = ls_POPPort & vbLf + "Port (Uses your local Outllook Default SMTP port settings)"
-                    ls_POPPort = ls_POPPort & vbLf + "Exchange (Send the message using the Microsoft Exchange mail submission Uniform Resource Identifier (URI)) "
-                    ToolTip1.SetToolTip(cmbDelivery, ls_POPPort)
-                    ls_POPPort = "Anonymous - Do not authenticate."
-                    ls_POPPort = ls_POPPort & vbLf + "Basic - Use basic clear-text authentication. When using this option you have to provide the user name and password."
-                    ls_POPPort = ls_POPPort & vbLf + "NTLM - The current process security context is used to authenticate with the service."
-                    ToolTip1.SetToolTip(cmbAuthenticate, ls_POPPort)
+                    ls_ToolTip = ""
+                    ls_ToolTip = "Pickup (Uses your local SMTP Server)"
+                    ls_ToolTip = ls_ToolTip & vbLf + "Port (Uses your local Outllook Default SMTP port settings)"
+                    ls_ToolTip = ls_ToolTip & vbLf + "Exchange (Send the message using the Microsoft Exchange mail submission Uniform Resource Identifier (URI)) "
+                    ToolTip1.SetToolTip(cmbDelivery, ls_ToolTip)
+                    ls_ToolTip = "Anonymous - Do not authenticate."
+                    ls_ToolTip = ls_ToolTip & vbLf + "Basic - Use basic clear-text authentication. When using this option you have to provide the user name and password."
+                    ls_ToolTip = ls_ToolTip & vbLf + "NTLM - The current process security context is used to authenticate with the service."
+                    ToolTip1.SetToolTip(cmbAuthenticate, ls_ToolTip)
                     WzTabcontrol.SelectedTab = WzTabcontrol.Tabs("SMTPSettings")
                     chkUseSMTPAuth.Focus()
                 Else
@@ -253,29 +253,29 @@ Partial Public Class FrmStartUp
                 End If
                 ' The POP fields load after the tab change on both branches, so they are filled
                 ' before the user reaches ReceiveData.
-                ls_AuthMethod = gf_GetRegSetting(gs_BQKey, "frmEmailSettings", "POPUserName", "")
-                If ls_AuthMethod <> "" Then
-                    txtUserName.Text = ls_AuthMethod
+                ls_POPSetting = gf_GetRegSetting(gs_BQKey, "frmEmailSettings", "POPUserName", "")
+                If ls_POPSetting <> "" Then
+                    txtUserName.Text = ls_POPSetting
                 End If
-                ls_AuthMethod = gf_GetRegSetting(gs_BQKey, "frmEmailSettings", "POPUserPassword", "")
-                If ls_AuthMethod <> "" Then
-                    txtUserPassword.Text = DoDecrypt(ls_AuthMethod)
+                ls_POPSetting = gf_GetRegSetting(gs_BQKey, "frmEmailSettings", "POPUserPassword", "")
+                If ls_POPSetting <> "" Then
+                    txtUserPassword.Text = DoDecrypt(ls_POPSetting)
                 End If
-                ls_AuthMethod = gf_GetRegSetting("ET100", "frmEmailSettings", "UsePOPSSL", "")
-                If ls_AuthMethod <> "" Then
-                    chkUseSSLPOP.Checked = ls_AuthMethod
+                ls_POPSetting = gf_GetRegSetting("ET100", "frmEmailSettings", "UsePOPSSL", "")
+                If ls_POPSetting <> "" Then
+                    chkUseSSLPOP.Checked = ls_POPSetting
                 End If
-                ls_AuthMethod = gf_GetRegSetting("ET100", "frmEmailSettings", "POPServer", "")
-                If ls_AuthMethod <> "" Then
-                    txtPOPServer.Text = ls_AuthMethod
+                ls_POPSetting = gf_GetRegSetting("ET100", "frmEmailSettings", "POPServer", "")
+                If ls_POPSetting <> "" Then
+                    txtPOPServer.Text = ls_POPSetting
                 End If
-                ls_AuthMethod = gf_GetRegSetting(gs_BQKey, "frmEmailSettings", "txtPOPPort", "")
-                If ls_AuthMethod <> "" Then
-                    txtPort.Text = ls_AuthMethod
+                ls_POPSetting = gf_GetRegSetting(gs_BQKey, "frmEmailSettings", "txtPOPPort", "")
+                If ls_POPSetting <> "" Then
+                    txtPort.Text = ls_POPSetting
                 End If
-                ls_AuthMethod = gf_GetRegSetting(gs_BQKey, "frmEmailSettings", "txtReceiveEmail", "")
-                If ls_AuthMethod <> "" Then
-                    TxtEmailFrom.Text = ls_AuthMethod
+                ls_POPSetting = gf_GetRegSetting(gs_BQKey, "frmEmailSettings", "txtReceiveEmail", "")
+                If ls_POPSetting <> "" Then
+                    TxtEmailFrom.Text = ls_POPSetting
                 End If
                 F.Visible = True
             Case "SMTPSettings"

@@ -207,10 +207,10 @@ Public Class frmMailServerSettings
         'Handle Multiple Email address from different email address by comma separated
         If TxtEmailFrom.TextLength > 0 Then
             Dim l_s_EmailAddress() As String
-            Dim photo_Counter As Short
+            Dim iAddress As Short
             l_s_EmailAddress = Split(TxtEmailFrom.Text, ",")
-            For photo_Counter = 0 To UBound(l_s_EmailAddress)
-                If Not gf_ValidateEmailAddress(l_s_EmailAddress(photo_Counter)) Then
+            For iAddress = 0 To UBound(l_s_EmailAddress)
+                If Not gf_ValidateEmailAddress(l_s_EmailAddress(iAddress)) Then
                     MessageBox.Show("E-mail address must be in valid e-mail address format." & vbCrLf & _
                                     "For example 'someone@example.com'", "Information", System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Information)
 

@@ -93,8 +93,8 @@ Partial Public Class frmMainUpdate
 		Dim cmdSrc As New OleDb.OleDbCommand
 		Dim AdSr As Object = New OleDb.OleDbDataAdapter
 		Dim dsFrom As New DataSet
-		Dim Ctr_e As Integer
-		Dim Ctr_Grp As Integer
+		Dim iEmpGroupWherePos As Integer
+		Dim iGroupWherePos As Integer
 		With cmdSrc
 			.CommandType = CommandType.Text
 			.Connection = cnGlobal
@@ -137,8 +137,8 @@ Partial Public Class frmMainUpdate
 					' Group SQL with no "WHERE" is replaced with a query listing every group. The
 					' replacement is stored back into sSQLEGID, so later views use it too. IndexOf
 					' is case-sensitive, so a lower-case "where" counts as missing.
-					Ctr_e = sSQLEGID.IndexOf("WHERE")
-					If Ctr_e < 0 Then sSQLEGID = "SELECT EGID,EGName From EmployeeGroup"
+					iEmpGroupWherePos = sSQLEGID.IndexOf("WHERE")
+					If iEmpGroupWherePos < 0 Then sSQLEGID = "SELECT EGID,EGName From EmployeeGroup"
 					cmdSrc.CommandText = sSQLEGID
 					AdSr.SelectCommand = cmdSrc
 					If dsFrom.Tables("EmpVen") Is Nothing = False Then 
@@ -229,8 +229,8 @@ Partial Public Class frmMainUpdate
 				ElseIf optActiivtyGrp.Checked And sSQLAGID <> "" Then 
 					' Same rule as the employee groups. Without "WHERE", sSQLAGID becomes the full
 					' ActivityGroup list.
-					Ctr_Grp = sSQLAGID.IndexOf("WHERE")
-					If Ctr_Grp < 0 Then sSQLAGID = "SELECT AGID,AGDesc From ActivityGroup"
+					iGroupWherePos = sSQLAGID.IndexOf("WHERE")
+					If iGroupWherePos < 0 Then sSQLAGID = "SELECT AGID,AGDesc From ActivityGroup"
 					cmdSrc.CommandText = sSQLAGID
 					AdSr.SelectCommand = cmdSrc
 					If dsFrom.Tables("ACTGRP") Is Nothing = False Then 
@@ -261,8 +261,8 @@ Partial Public Class frmMainUpdate
 				ElseIf optExpenseGrp.Checked And sSQLEXGID <> "" Then 
 					' Same rule again. Without "WHERE", sSQLEXGID becomes the full ExpenseGroup
 					' list.
-					Ctr_Grp = sSQLEXGID.IndexOf("WHERE")
-					If Ctr_Grp < 0 Then sSQLEXGID = "SELECT XGID,XGName From ExpenseGroup"
+					iGroupWherePos = sSQLEXGID.IndexOf("WHERE")
+					If iGroupWherePos < 0 Then sSQLEXGID = "SELECT XGID,XGName From ExpenseGroup"
 					cmdSrc.CommandText = sSQLEXGID
 					AdSr.SelectCommand = cmdSrc
 					If dsFrom.Tables("EXPGRP") Is Nothing = False Then 

@@ -394,7 +394,7 @@ Public Class frmNavigator
         ' OLE Automation dates count in days, so this sets the last query ten days back. The
         ' first tick then sees an elapsed time above any interval up to 14,400 minutes.
         fv_lastQueryTime = System.DateTime.FromOADate(Now.ToOADate - 10)
-        gs_DllPath = gf_GetRegSetting(gs_BQKey, "GENERAL", "FOLDER_LOC", "")
+        gs_DownloadFolder = gf_GetRegSetting(gs_BQKey, "GENERAL", "FOLDER_LOC", "")
 
         '---Displaying the update dialog if "Download eTools Email Attachments At Startup" option is on
         Dim lv_temp As Object

@@ -134,10 +134,10 @@ Partial Public Class frmeToolsReceive
             ' Load takes the minutes from the navigator.
             frmNavigator.DefInstance.txtNotifyMinutes.Text = txtnotifymin.Text
             If chkfollocation.Checked Then
-                gs_DllPath = txtAutoFolder.Text.Trim
-                If gs_DllPath <> "" Then Dir1.Path = gs_DllPath
+                gs_DownloadFolder = txtAutoFolder.Text.Trim
+                If gs_DownloadFolder <> "" Then Dir1.Path = gs_DownloadFolder
             Else
-                gs_DllPath = Application.StartupPath
+                gs_DownloadFolder = Application.StartupPath
             End If
         Catch ex As Exception
             gp_ExceptionHandler(ex, False)

@@ -49,21 +49,21 @@ Partial Public Class frmeToolsReceive
 
             If chkfollocation.CheckState = CheckState.Checked Then
 
-                ' With the shared-folder option on, gs_DllPath comes from the GENERAL section.
-                ' With it off, gs_DllPath becomes the startup folder and the folder box is
+                ' With the shared-folder option on, gs_DownloadFolder comes from the GENERAL section.
+                ' With it off, gs_DownloadFolder becomes the startup folder and the folder box is
                 ' cleared.
-                gs_DllPath = gf_GetRegSetting(gs_BQKey, "GENERAL", "FOLDER_LOC", "")
-                txtAutoFolder.Text = gs_DllPath
+                gs_DownloadFolder = gf_GetRegSetting(gs_BQKey, "GENERAL", "FOLDER_LOC", "")
+                txtAutoFolder.Text = gs_DownloadFolder
             Else
-                gs_DllPath = Application.StartupPath
+                gs_DownloadFolder = Application.StartupPath
                 txtAutoFolder.Text = ""
             End If
 
             ' An empty shared folder leaves Dir1 and File1 on their designer paths. Assigning a
             ' folder that does not exist raises, and the Catch handles it.
             If chkfollocation.CheckState = CheckState.Checked Then
-                If Not Trim(gs_DllPath) = "" Then
-                    Dir1.Path = gs_DllPath
+                If Not Trim(gs_DownloadFolder) = "" Then
+                    Dir1.Path = gs_DownloadFolder
                 End If
             Else
                 ' These per-form keys use the trimmed, upper-cased form name as the section. Every
@@ -78,8 +78,8 @@ Partial Public Class frmeToolsReceive
             End If
 
             If chkfollocation.CheckState = CheckState.Checked Then
-                If Not Trim(gs_DllPath) = "" Then
-                    File1.Path = gs_DllPath
+                If Not Trim(gs_DownloadFolder) = "" Then
+                    File1.Path = gs_DownloadFolder
                 End If
             Else
 

@@ -27,7 +27,7 @@ Partial Public Class frmeToolsReceive
         Dim ocmd As OleDbCommand = New OleDbCommand
         Dim lb_AddNewTerm As Boolean
         Dim lb_AddNewCurrency As Boolean
-        Dim lb_AskOverWriteOne As Boolean
+        Dim lb_OverwriteAll As Boolean
         Dim s_TheMsg As String
         Dim s_ClientID As String
         Dim d_Temp As Date
@@ -41,7 +41,7 @@ Partial Public Class frmeToolsReceive
 
         lb_AddNewTerm = False
         lb_AddNewCurrency = False
-        lb_AskOverWriteOne = False
+        lb_OverwriteAll = False
         ' iCount is the zero-based record counter used by the progress label and bar. It
         ' advances for skipped, ignored and saved records alike.
         iCount = 0
@@ -145,7 +145,7 @@ Partial Public Class frmeToolsReceive
                         End If
                         If OptClientABO.Checked = True Then
                             'Records found
-                            If lb_AskOverWriteOne = False Then
+                            If lb_OverwriteAll = False Then
                                 i_Ans = MsgBox(" Do you want to overwrite " & gs_Client_CusLabels(0) & "ID = " _
                                 & MyDataArrayClient(idx).Trim & vbCrLf & vbCrLf & " NOTE : Press Cancel to Continue without Confirmation", MsgBoxStyle.OkCancel Or MsgBoxStyle.AbortRetryIgnore Or MsgBoxStyle.Critical Or MsgBoxStyle.Question, gs_Client_CusLabels(0) & " OverWriting Confirmation...")
                                 ' DO NOT SHOW CLIENT MESSAGE AGAIN IF ANSWER IS CANCEL
@@ -154,7 +154,7 @@ Partial Public Class frmeToolsReceive
                                     ' flag that skips the question for every later duplicate
                                     ' in this run. Any answer other than Yes or Cancel leaves
                                     ' the record as it is.
-                                    lb_AskOverWriteOne = True
+                                    lb_OverwriteAll = True
                                     i_Ans = MsgBoxResult.Yes
                                 End If
                             Else

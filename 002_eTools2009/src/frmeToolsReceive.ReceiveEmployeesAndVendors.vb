@@ -6,7 +6,7 @@ Partial Public Class frmeToolsReceive
     Inherits System.Windows.Forms.Form
 #Region "Receive Vendor/Employee Section"
     Public Sub fp_ReceiveEmpVendata(ByRef objProg As frmSendReceive)
-        Dim sMemo As String
+        Dim sEmployeeID As String
         Dim lDataCount As Integer
         Dim FieldCount As Integer
         Dim iPos As Integer
@@ -36,13 +36,13 @@ Partial Public Class frmeToolsReceive
                 If MyDataArrayEV(lDataCount) = "" Then GoTo NextRecord
 
                 objProg.UltraLabel1.Text = " Reading [" & gs_Employee_CusLabels(0) & "/" & gs_Vendor_CusLabels(0) & "] Record " & iRecordCount & " of " & EVTotal_Records
-                sMemo = gf_CleanString(MyDataArrayEV(lDataCount))
+                sEmployeeID = gf_CleanString(MyDataArrayEV(lDataCount))
                 IsNSS = False
                 'check sercurity information
                 If STotal_Records > 0 Then
-                    Call fp_receiveSecurity(sMemo, IsNSS)
+                    Call fp_receiveSecurity(sEmployeeID, IsNSS)
                 End If
-                dRowEmpVen = dsEmpVen.Tables("EmpVen").Select("EmployeeID='" & Trim(sMemo).Replace("'", "''") & "'")
+                dRowEmpVen = dsEmpVen.Tables("EmpVen").Select("EmployeeID='" & Trim(sEmployeeID).Replace("'", "''") & "'")
                 lNext = 0
                 If dRowEmpVen.Length > 0 Then
                     If IsNSS Then
@@ -53,7 +53,7 @@ Partial Public Class frmeToolsReceive
                             .CommandText = sSQL
                         End With
                         strCmd.Parameters.Clear()
-                        strCmd.Parameters.AddWithValue("@EmployeeID", sMemo)
+                        strCmd.Parameters.AddWithValue("@EmployeeID", sEmployeeID)
                         strCmd.ExecuteNonQuery()
                     End If
                     If OptEmployeeNO.Checked = True Then
@@ -247,7 +247,7 @@ Partial Public Class frmeToolsReceive
                             .CommandType = CommandType.Text
                             .CommandText = sSQL
                         End With
-                        strCmd.Parameters.AddWithValue("@EmployeeID", sMemo.Trim)
+                        strCmd.Parameters.AddWithValue("@EmployeeID", sEmployeeID.Trim)
                         strCmd.ExecuteNonQuery()
                         Catch ex As Exception
 

@@ -30,8 +30,8 @@ Partial Public Class frmeToolsReceive
         ' Set once the user presses Cancel on the overwrite prompt, and kept for the rest of this
         ' call.
         Dim strOver As Boolean
-        Dim bAddMessingProjectMgrs As Boolean
-        Dim bAddMessingEmployeeID As Boolean
+        Dim bClientMissing As Boolean
+        Dim bEmployeeMissing As Boolean
         Dim drTerms As DataRow()
 
         Dim X As Int32
@@ -48,13 +48,13 @@ Partial Public Class frmeToolsReceive
         ' iCount drives both the label and the progress bar. It starts at 0, so the first record
         ' shows as "Record 0 of" the total.
         iCount = 0 'INITIALIZE PROGRESS COUNTER
-        bAddMessingEmployeeID = False
-        bAddMessingProjectMgrs = False
+        bEmployeeMissing = False
+        bClientMissing = False
 
         ' Each received record takes 75 consecutive slots of MyDataArrayClient, read at offsets
         ' X+0 to X+74. The second record starts at index 75, so its ClientID (offset 10) is at
         ' index 85 and its Term name (offset 39) is at index 114.
-        Dim clintArraySize As Int32 = CInt("75")
+        Dim iProjectFields As Int32 = 75
         Try
             With cmdCountRecords
                 .Connection = cnGlobal
@@ -76,7 +76,7 @@ Partial Public Class frmeToolsReceive
 
             ' The loop reads up to X+74, so the array must hold whole 75-slot records. A trailing
             ' partial record raises an index error, which ends the run through the Catch block.
-            For X = 0 To UBound(MyDataArrayClient) Step clintArraySize
+            For X = 0 To UBound(MyDataArrayClient) Step iProjectFields
 
                 ' A record whose ID slot is empty is skipped but still counted in the progress.
                 ' The test uses the untrimmed value, so an ID made only of spaces is not caught
@@ -113,7 +113,7 @@ Partial Public Class frmeToolsReceive
 
                 objProg.UltraLabel1.Text = "Reading [" & gs_Project_CusLabels(0) & "] Record " & CStr(iCount) & " of " & PTotal_Records
 
-                bAddMessingProjectMgrs = False
+                bClientMissing = False
                 cmdCountRecords.CommandText = "SELECT COUNT(*) FROM Client WHERE ClientID=?;"
                 cmdCountRecords.Parameters.Clear()
                 cmdCountRecords.Parameters.AddWithValue("?", MyDataArrayClient(X + 10).Trim)
@@ -121,15 +121,15 @@ Partial Public Class frmeToolsReceive
                 ' ClientID counts as missing unless the Client table holds a row with an empty
                 ' ClientID. The employee check below behaves the same way.
                 If cmdCountRecords.ExecuteScalar = 0 Then
-                    bAddMessingProjectMgrs = True
+                    bClientMissing = True
                 End If
 
-                bAddMessingEmployeeID = False
+                bEmployeeMissing = False
                 cmdCountRecords.CommandText = "SELECT COUNT(*) FROM Employee WHERE EmployeeID=?;"
                 cmdCountRecords.Parameters.Clear()
                 cmdCountRecords.Parameters.AddWithValue("?", MyDataArrayClient(X + 11).Trim)
                 If cmdCountRecords.ExecuteScalar = 0 Then
-                    bAddMessingEmployeeID = True
+                    bEmployeeMissing = True
                 End If
 
 
@@ -187,7 +187,7 @@ Partial Public Class frmeToolsReceive
                             ' ADD 1 : MISSING CLIENT CODES
 
                             'DETERMINE CLIENT LOOKING UP BY CLIENTID
-                            If bAddMessingProjectMgrs = True Then
+                            If bClientMissing = True Then
                                 ' Refusing to create the client skips the whole project record,
                                 ' not just the client.
                                 If OptMCNC.Checked Then
@@ -219,7 +219,7 @@ Partial Public Class frmeToolsReceive
 
                             ' ADD 2 : MISSING EMPLOYEE CODES
                             iUserResponse2 = 0
-                            If bAddMessingEmployeeID = True Then
+                            If bEmployeeMissing = True Then
                                 ' Refusing to create the employee also skips the whole project
                                 ' record.
                                 If OptMENC.Checked Then
@@ -645,7 +645,7 @@ CONTINUE_MODIFY:
                     iUserResponse2 = 0
 
                     'DETERMINE CLIENT LOOKING UP BY CLIENTID
-                    If bAddMessingProjectMgrs = True Then
+                    If bClientMissing = True Then
                         If OptMCNC.Checked Then
                             GoTo NEXT_RECORD
                         Else
@@ -670,7 +670,7 @@ CONTINUE_MODIFY:
 
                     ' ADD 2 : MISSING EMPLOYEE CODES
                     iUserResponse2 = 0
-                    If bAddMessingEmployeeID = True Then
+                    If bEmployeeMissing = True Then
                         If OptMENC.Checked Then
                             GoTo NEXT_RECORD
                         Else

@@ -63,7 +63,7 @@ Module mdlGMain
 
 
     Public gs_SecurityOn As String
-    Public gs_DllPath As String
+    Public gs_DownloadFolder As String
     Public gs_DatabaseType As String
 
     Sub main()
@@ -981,10 +981,10 @@ Exit_Here:
     End Function
 
     Public Function CheckPassword(ByRef filetocheck As String, ByRef ConnectString As String)
-        Dim WriteoutputOK As Boolean = False
+        Dim bConnected As Boolean = False
 
-        While WriteoutputOK = False
-            WriteoutputOK = lf_MakeConnection(filetocheck, ConnectString)
+        While bConnected = False
+            bConnected = lf_MakeConnection(filetocheck, ConnectString)
             'loops until the right password is entered
             'or the Cancel button or Do retype button not panel active
         End While

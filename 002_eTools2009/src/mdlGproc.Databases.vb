@@ -151,8 +151,8 @@ DbError:
             ' below comes back here instead of leaving the function.
             Resume 222
 222:
-            Dim sDatabase As String = "Software\BRINOMEX\" & gs_BQKey
-            If gf_GetfromReg(sDatabase, "UseWinAuth") <> "0" Then
+            Dim sRegKey As String = "Software\BRINOMEX\" & gs_BQKey
+            If gf_GetfromReg(sRegKey, "UseWinAuth") <> "0" Then
                 gs_ConnectString = "Provider=SQLOLEDB;Data Source=" & Trim(gs_ServerName) & ";" & "Initial Catalog=" & Trim(gs_InitialCatalog) & ";" & _
                                     "Integrated Security = SSPI;"
             Else
@@ -231,7 +231,7 @@ gotoCheckversion3:
     ''' <summary>
     ''' On Error Resume Next swallows any failure, so a failed write never reaches the caller.
     ''' </summary>
-    Public Sub WriteToLogFile(ByVal OutStream As String, ByVal LogType As EventLogEntryType, ByVal mPath As String, ByVal mFileName As String)
+    Public Sub WriteToLogFile(ByVal sMessage As String, ByVal LogType As EventLogEntryType, ByVal mPath As String, ByVal mFileName As String)
         '' Appends the entry to the .ldb file beside an Access database.
         On Error Resume Next
 
@@ -245,7 +245,7 @@ gotoCheckversion3:
             ldbFile = Left(gs_DBDir, Len(gs_DBDir) - 3) & "ldb"
             Dim objFileStream As New StreamWriter(ldbFile, True, System.Text.Encoding.Default)
             ' Each entry spans three lines: the text, the path and the file name.
-            Dim mEventEntry As String = OutStream & Chr(13) & Chr(10) & mPath & Chr(13) & Chr(10) & mFileName
+            Dim mEventEntry As String = sMessage & Chr(13) & Chr(10) & mPath & Chr(13) & Chr(10) & mFileName
             objFileStream.WriteLine(mEventEntry)
             objFileStream.Close()
         End If

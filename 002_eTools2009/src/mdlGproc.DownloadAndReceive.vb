@@ -109,11 +109,11 @@ Partial Module mdlGproc
             If File.Exists(Application.StartupPath & "\ReadMails.xml") Then
                 oReadMails.ReadXml(Application.StartupPath & "\ReadMails.xml", XmlReadMode.DiffGram)
             End If
-            Dim intNmaeQueueVersion As Integer = 0
+            Dim intMajorVersion As Integer = 0
             If Application.ProductVersion.Length > 0 Then
                 strVersion = Assembly.GetExecutingAssembly.FullName
                 strVersion = strVersion.Substring(20, 2)
-                intNmaeQueueVersion = CInt(strVersion)
+                intMajorVersion = CInt(strVersion)
             End If
             For lngCounter = 1 To lngTotalMessages
                 f.Label1.Text = " Downloading [" & CStr(lngCounter) & " ] Mail  of " & lngTotalMessages
@@ -124,7 +124,7 @@ Partial Module mdlGproc
 
                 objEmail = objPOP3.GetMessage(CInt(lngCounter), True)
                 strMessageDate = objEmail.Date
-                If intNmaeQueueVersion >= 9 Then
+                If intMajorVersion >= 9 Then
                     If Not (objEmail.GetCustomHeader("Subject").Contains("-ET")) Then ' Checking for '-ET' tag
 
                         Continue For ' DONT DOWNLOAD

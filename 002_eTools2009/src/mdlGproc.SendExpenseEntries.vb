@@ -15,9 +15,9 @@ Partial Module mdlGproc
         Dim sSQL As String
         Dim rdJobs As OleDbDataReader
         Dim sJobs As String
-        Dim sTHeader As String
-        Dim sSend() As String
-        Dim sFIniFile As String
+        Dim sBody As String
+        Dim sSender() As String
+        Dim sFileFullPath As String
         Dim sFileName As String
         Dim f As System.IO.StreamWriter
 
@@ -28,29 +28,29 @@ Partial Module mdlGproc
         Dim dTemp1 As Double
         Dim dTemp2 As Double
 
-        Dim iPC As Long
+        Dim lFileSize As Long
         Dim fs As System.IO.FileStream
         Dim sTo As String
         Dim sFrom As String
         Dim sList() As String
         Dim i As Integer
-        Dim sEDef() As String
+        Dim sBodyLines() As String
 
 
         Dim attach As System.Net.Mail.Attachment
-        Dim rhostvalue As String
+        Dim sSetting As String
 
 
         Dim objMessage As System.Net.Mail.MailMessage
         Dim objSMTP As System.Net.Mail.SmtpClient
         Try
-            sTHeader = "The following file was sent by BillQuick eTools" & vbCrLf
-            sTHeader = sTHeader & "Expense Entries for BillQuick eTools" & vbCrLf
-            Dim sSendTo(1) As String
-            sSendTo(0) = ""
-            sSendTo(1) = ""
-            ' sSend holds two empty strings and is used only by the MAPI call.
-            sSend = sSendTo
+            sBody = "The following file was sent by BillQuick eTools" & vbCrLf
+            sBody = sBody & "Expense Entries for BillQuick eTools" & vbCrLf
+            Dim sNoSender(1) As String
+            sNoSender(0) = ""
+            sNoSender(1) = ""
+            ' sSender holds two empty strings and is used only by the MAPI call.
+            sSender = sNoSender
 
             If gs_sSQLExp.Trim = "" Then
                 MessageBox.Show("No records selected", "Information", MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -92,9 +92,9 @@ Partial Module mdlGproc
             End If
             iJobCount = 1
 
-            sFIniFile = sFilePath
+            sFileFullPath = sFilePath
             ' Append is False, so an existing file with the same name is overwritten.
-            f = New System.IO.StreamWriter(sFIniFile, False, System.Text.Encoding.Default)
+            f = New System.IO.StreamWriter(sFileFullPath, False, System.Text.Encoding.Default)
             ' The count query is made by text replacement on the export query. The export query
             ' must select "*" and may contain no other "*", and its ORDER BY must read exactly
             ' "ORDER BY ExpenseLog.ELDate", or the count query will not match the rows exported.
@@ -105,7 +105,7 @@ Partial Module mdlGproc
             cmd = Nothing
             If iJobCount <= 0 Then
                 MessageBox.Show("No records selected", "Information", MessageBoxButtons.OK, MessageBoxIcon.Information)
-                f.Close() : Kill(sFIniFile)
+                f.Close() : Kill(sFileFullPath)
                 Exit Sub
             End If
             frmNavigator.DefInstance.Visible = False
@@ -252,12 +252,12 @@ Partial Module mdlGproc
                 Exit Sub
             End If
 
-            fs = System.IO.File.OpenRead(sFIniFile)
-            iPC = fs.Length()
+            fs = System.IO.File.OpenRead(sFileFullPath)
+            lFileSize = fs.Length()
             fs.Close()
             ' The threshold is 1024 KiB. For example, 1,100,000 bytes / 1024 is about 1074, so the
             ' warning shows. It is only a warning, and sending continues.
-            If iPC / 1024 > (1024) Then
+            If lFileSize / 1024 > (1024) Then
                 MessageBox.Show("Attachment size is more than 2 MB and will take a while to send it out.", "Message", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
 
             End If
@@ -271,21 +271,21 @@ Partial Module mdlGproc
                 Dim sSubj As String
                 sSubj = frmMainExpense.DefInstance.Txt_Subj.Text.Trim & "-ET"
 
-                sTHeader = "The following file was sent by BillQuick eTools" & vbCrLf
-                sTHeader = sTHeader & "Expense Entries for BillQuick eTools" & vbCrLf
+                sBody = "The following file was sent by BillQuick eTools" & vbCrLf
+                sBody = sBody & "Expense Entries for BillQuick eTools" & vbCrLf
                 ' The header contains no ".", so this gives a single-element array holding the
                 ' whole header.
-                sEDef = Split(sTHeader, ".")
+                sBodyLines = Split(sBody, ".")
                 frmProg.UltraLabel1.Text = "Sending user information..."
-                gp_SendUsingMAPI("", "", sSend, sList, imax, sSubj, sEDef, sFileName)
+                gp_SendUsingMAPI("", "", sSender, sList, imax, sSubj, sBodyLines, sFileName)
             Else
 
                 objMessage = New System.Net.Mail.MailMessage()
-                attach = New System.Net.Mail.Attachment(sFIniFile)
+                attach = New System.Net.Mail.Attachment(sFileFullPath)
                 objSMTP = New System.Net.Mail.SmtpClient()
                 Dim objCrd As New System.Net.NetworkCredential
 
-                rhostvalue = gf_GetRegSetting(gs_BQKey, "frmEmailSettings", "UserName", "")
+                sSetting = gf_GetRegSetting(gs_BQKey, "frmEmailSettings", "UserName", "")
                 sFrom = frmMainExpense.DefInstance.Txt_From.Text.Trim
 
                 With objMessage
@@ -294,38 +294,38 @@ Partial Module mdlGproc
                         .To.Add(New System.Net.Mail.MailAddress(sList(i)))
                         ' A recipient whose part before "@" equals the stored SMTP user name stops
                         ' the send before anything is sent.
-                        If (rhostvalue.Trim = sList(i).Substring(0, sList(i).IndexOf("@"))) Then
+                        If (sSetting.Trim = sList(i).Substring(0, sList(i).IndexOf("@"))) Then
                             MessageBox.Show("E-mail address must be valid " & Chr(13) & "Please check SMTP Username. 'To'Field and Smtp username cannot be same", "Information", MessageBoxButtons.OK, MessageBoxIcon.Information)
 
                             Exit Sub
                         End If
                     Next i
                     .Subject = frmMainExpense.DefInstance.Txt_Subj.Text.Trim & "-ET"
-                    sTHeader = "The following file was sent by BillQuick eTools" & vbNewLine
-                    sTHeader = sTHeader & "Expense Entries for BillQuick eTools" & vbCrLf
-                    .Body = sTHeader
+                    sBody = "The following file was sent by BillQuick eTools" & vbNewLine
+                    sBody = sBody & "Expense Entries for BillQuick eTools" & vbCrLf
+                    .Body = sBody
                     .Attachments.Add(attach)
 
                 End With
                 ' Host, port, delivery method and credentials are applied only when the stored
                 ' Authenticate value is true. Otherwise the SmtpClient keeps its default settings.
-                rhostvalue = gf_GetRegSetting(gs_BQKey, "frmEmailSettings", "Authenticate", "")
+                sSetting = gf_GetRegSetting(gs_BQKey, "frmEmailSettings", "Authenticate", "")
 
-                If rhostvalue <> "" Then
-                    If CBool(rhostvalue) = True Then
+                If sSetting <> "" Then
+                    If CBool(sSetting) = True Then
 
-                        rhostvalue = gf_GetRegSetting(gs_BQKey, "frmEmailSettings", "SMTPServer", "")
-                        If rhostvalue <> "" Then
-                            objSMTP.Host = rhostvalue
+                        sSetting = gf_GetRegSetting(gs_BQKey, "frmEmailSettings", "SMTPServer", "")
+                        If sSetting <> "" Then
+                            objSMTP.Host = sSetting
                         End If
-                        rhostvalue = gf_GetRegSetting(gs_BQKey, "frmEmailSettings", "txtSMTPPort", "")
-                        If rhostvalue <> "" Then
-                            objSMTP.Port = rhostvalue
+                        sSetting = gf_GetRegSetting(gs_BQKey, "frmEmailSettings", "txtSMTPPort", "")
+                        If sSetting <> "" Then
+                            objSMTP.Port = sSetting
                         End If
 
-                        rhostvalue = gf_GetRegSetting(gs_BQKey, "frmEmailSettings", "DeliveryMethod", "")
-                        If rhostvalue <> "" Then
-                            Select Case UCase(rhostvalue)
+                        sSetting = gf_GetRegSetting(gs_BQKey, "frmEmailSettings", "DeliveryMethod", "")
+                        If sSetting <> "" Then
+                            Select Case UCase(sSetting)
                                 Case "NETWORK"
                                     objSMTP.DeliveryMethod = Net.Mail.SmtpDeliveryMethod.Network
                                 Case "SPECIFIED PICKUP DIRECTORY"
@@ -339,9 +339,9 @@ Partial Module mdlGproc
 
                         End If
 
-                        rhostvalue = gf_GetRegSetting(gs_BQKey, "frmEmailSettings", "Authentication", "")
-                        If rhostvalue <> "" Then
-                            Select Case UCase(rhostvalue)
+                        sSetting = gf_GetRegSetting(gs_BQKey, "frmEmailSettings", "Authentication", "")
+                        If sSetting <> "" Then
+                            Select Case UCase(sSetting)
                                 Case "ANONYMOUS"
                                     ' Anonymous, NTLM and unrecognised values all use the current
                                     ' Windows logon credentials.
@@ -349,13 +349,13 @@ Partial Module mdlGproc
                                 Case "BASIC"
                                     objSMTP.UseDefaultCredentials = False
 
-                                    rhostvalue = gf_GetRegSetting(gs_BQKey, "frmEmailSettings", "UserName", "")
-                                    If rhostvalue <> "" Then
-                                        objCrd.UserName = rhostvalue
+                                    sSetting = gf_GetRegSetting(gs_BQKey, "frmEmailSettings", "UserName", "")
+                                    If sSetting <> "" Then
+                                        objCrd.UserName = sSetting
                                     End If
-                                    rhostvalue = gf_GetRegSetting(gs_BQKey, "frmEmailSettings", "UserPassword", "")
-                                    If rhostvalue <> "" Then
-                                        objCrd.Password = DoDecrypt(rhostvalue)
+                                    sSetting = gf_GetRegSetting(gs_BQKey, "frmEmailSettings", "UserPassword", "")
+                                    If sSetting <> "" Then
+                                        objCrd.Password = DoDecrypt(sSetting)
                                     End If
 
                                     objSMTP.Credentials = objCrd
@@ -374,8 +374,8 @@ Partial Module mdlGproc
 
                 ' The implicit conversion to Boolean accepts only "True" or "False"; any other
                 ' stored value, including an empty one, throws.
-                rhostvalue = gf_GetRegSetting("ET100", "frmEmailSettings", "UseSSL", "")
-                objSMTP.EnableSsl = rhostvalue
+                sSetting = gf_GetRegSetting("ET100", "frmEmailSettings", "UseSSL", "")
+                objSMTP.EnableSsl = sSetting
 
                 Try
                     frmProg.UltraLabel1.Text = "Sending user information..."
@@ -406,7 +406,7 @@ Partial Module mdlGproc
 
                 End Try
                 ' The file is deleted whether the send succeeded or failed.
-                Kill(sFIniFile)
+                Kill(sFileFullPath)
             End If
             Exit Sub
 

@@ -15,7 +15,7 @@ Partial Module mdlGproc
 		Public Sub gp_CreateTE(ByVal frmForm As System.Windows.Forms.Form)
 			
 			Dim sSQL As String
-			Dim staFromTo() As String
+			Dim staSender() As String
 			Dim staTo() As String
 			
 			Const BQ_RTE1 As String = "The following file was sent by BillQuick eTools" & vbCrLf & "Time Entries for BillQuick eTools" & vbCrLf
@@ -27,16 +27,16 @@ Partial Module mdlGproc
 
             Dim iRecordCount As Int32
 
-            Dim strData, strToFrom As String
-            Dim strTempFileName, strStatus As String
+            Dim strData, strDateRange As String
+            Dim strTempFileName, strFilePath As String
 
-            Dim strUName As String
+            Dim strFileName As String
             Dim Output As System.IO.StreamWriter
-            Dim strToList, strFrom As String
+            Dim strToList, strSubject As String
             Try
-                ReDim staFromTo(1)
-                staFromTo(0) = ""
-                staFromTo(1) = ""
+                ReDim staSender(1)
+                staSender(0) = ""
+                staSender(1) = ""
                 strData = BQ_RTE1
                 If gs_sSQLTE.Trim = "" Then
                     MessageBox.Show("No records selected", "Information", MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -50,16 +50,16 @@ Partial Module mdlGproc
                 End If
                 ' "hh" is the 12-hour clock with no AM/PM marker. Two exports twelve hours apart
                 ' to the same second get the same name, and the second overwrites the first.
-                strStatus = Format(Now, "dd MMM yyy hhmmss")
+                strFilePath = Format(Now, "dd MMM yyy hhmmss")
                 ' An empty user ID falls back to SUPERVISOR so the file name always has a user
                 ' prefix.
                 If IsDBNull(gs_UserID) OrElse gs_UserID = String.Empty Then
                     gs_UserID = "SUPERVISOR"
                 End If
-                strUName = UCase(gs_UserID) & "_" & strStatus & ".te"
+                strFileName = UCase(gs_UserID) & "_" & strFilePath & ".te"
                 ' The leading backslash lets the name be appended directly to a folder path.
-                ' strUName keeps the bare name for the MAPI attachment.
-                strStatus = "\" & UCase(gs_UserID) & "_" & strStatus & ".te"
+                ' strFileName keeps the bare name for the MAPI attachment.
+                strFilePath = "\" & UCase(gs_UserID) & "_" & strFilePath & ".te"
                 If frmMaintime.DefInstance.chkSkipEmail.CheckState = CheckState.Checked Then
                     Try
                         Dim dlg As FolderBrowserDialog = New FolderBrowserDialog()
@@ -70,7 +70,7 @@ Partial Module mdlGproc
                             MessageBox.Show("Please select the path for the file", "Message", MessageBoxButtons.OK, MessageBoxIcon.Information)
                             Exit Sub
                         Else
-                            strStatus = dlg.SelectedPath + strStatus
+                            strFilePath = dlg.SelectedPath + strFilePath
                         End If
                     Catch ex As Exception
                     End Try
@@ -78,11 +78,11 @@ Partial Module mdlGproc
                 Else
                     ' When e-mailing, the file is written under the application folder and deleted
                     ' after the send attempt.
-                    strStatus = AppPath & strStatus
+                    strFilePath = AppPath & strFilePath
                 End If
                 iRecordCount = 1
 
-                strTempFileName = strStatus
+                strTempFileName = strFilePath
                 ' The file is created, or truncated, before the record count is known. It is
                 ' written in the system's default ANSI code page.
                 Output = New System.IO.StreamWriter(strTempFileName, False, System.Text.Encoding.Default)
@@ -124,11 +124,11 @@ Partial Module mdlGproc
                 If frmMaintime.DefInstance.optFromDate.Checked = True Then
                     ' The dates are written with CStr, so their format follows the current
                     ' culture.
-                    strToFrom = "Date range from " & CStr(frmMaintime.DefInstance.cmbDate1.Value.Date) & " to " & CStr(frmMaintime.DefInstance.cmbDate2.Value.Date)
+                    strDateRange = "Date range from " & CStr(frmMaintime.DefInstance.cmbDate1.Value.Date) & " to " & CStr(frmMaintime.DefInstance.cmbDate2.Value.Date)
                 Else
-                    strToFrom = "Date range = All "
+                    strDateRange = "Date range = All "
                 End If
-                strData = strData & vbTab & strToFrom
+                strData = strData & vbTab & strDateRange
 
 
                 strData = strData & vbTab & "END OF HEADER DATA"
@@ -251,7 +251,7 @@ Partial Module mdlGproc
                 Dim strMsg As String
                 If frmMaintime.DefInstance.chkSkipEmail.CheckState = CheckState.Checked Then
                     strMsg = "The selected data was saved to this file " & vbLf & vbLf
-                    strMsg = strMsg & strStatus & vbLf & vbLf
+                    strMsg = strMsg & strFilePath & vbLf & vbLf
                     strMsg = strMsg & "You can send this file via email using your email" & vbLf
                     strMsg = strMsg & "program. If you prefer to email directly from this" & vbLf
                     strMsg = strMsg & "program, you must uncheck the 'Email Later' option." & vbLf
@@ -275,14 +275,14 @@ Partial Module mdlGproc
                     If gs_EmailUsing = "MAPI" Then
                         Dim iRecps As Integer
                         iRecps = staTo.Length
-                        ' strFrom carries the subject text plus "-ET", the same value the SMTP
+                        ' strSubject carries the subject text plus "-ET", the same value the SMTP
                         ' path uses as the subject.
-                        strFrom = frmMaintime.DefInstance.Txt_Subj.Text.Trim() & "-ET"
+                        strSubject = frmMaintime.DefInstance.Txt_Subj.Text.Trim() & "-ET"
                         ' BQ_RTE1 contains no ".", so this split yields a single element holding
                         ' the whole text.
-                        Dim strSub() As String = Split(BQ_RTE1, ".")
+                        Dim strBody() As String = Split(BQ_RTE1, ".")
                         frmStatus.UltraLabel1.Text = "Sending user information..."
-                        gp_SendUsingMAPI("", "", staFromTo, staTo, iRecps, strFrom, strSub, strUName)
+                        gp_SendUsingMAPI("", "", staSender, staTo, iRecps, strSubject, strBody, strFileName)
                     Else
 
                         Dim message As New System.Net.Mail.MailMessage
@@ -294,7 +294,7 @@ Partial Module mdlGproc
                         Dim strSmtpFrom As String
                         strSmtpFrom = frmMaintime.DefInstance.Txt_From.Text.Trim
 
-                        Dim Smtpusername, stremailPN As String
+                        Dim Smtpusername, strSetting As String
                         Smtpusername = gf_GetRegSetting(gs_BQKey, "frmEmailSettings", "UserName", "")
                         With message
                             .From = New MailAddress(strSmtpFrom)
@@ -319,21 +319,21 @@ Partial Module mdlGproc
                         ' The host, port, delivery and authentication settings below apply only
                         ' when Authenticate is stored as true. Otherwise SmtpClient keeps its
                         ' defaults.
-                        stremailPN = gf_GetRegSetting(gs_BQKey, "frmEmailSettings", "Authenticate", "")
+                        strSetting = gf_GetRegSetting(gs_BQKey, "frmEmailSettings", "Authenticate", "")
 
-                        If stremailPN <> "" Then
-                            If CBool(stremailPN) = True Then
-                                stremailPN = gf_GetRegSetting(gs_BQKey, "frmEmailSettings", "SMTPServer", "")
-                                If stremailPN <> "" Then
-                                    smtpMail.Host = stremailPN.Trim
+                        If strSetting <> "" Then
+                            If CBool(strSetting) = True Then
+                                strSetting = gf_GetRegSetting(gs_BQKey, "frmEmailSettings", "SMTPServer", "")
+                                If strSetting <> "" Then
+                                    smtpMail.Host = strSetting.Trim
                                 End If
-                                stremailPN = gf_GetRegSetting(gs_BQKey, "frmEmailSettings", "txtSMTPPort", "")
-                                If stremailPN <> "" Then
-                                    smtpMail.Port = CInt(stremailPN.Trim)
+                                strSetting = gf_GetRegSetting(gs_BQKey, "frmEmailSettings", "txtSMTPPort", "")
+                                If strSetting <> "" Then
+                                    smtpMail.Port = CInt(strSetting.Trim)
                                 End If
-                                stremailPN = gf_GetRegSetting(gs_BQKey, "frmEmailSettings", "DeliveryMethod", "")
-                                If stremailPN <> "" Then
-                                    Select Case UCase(stremailPN)
+                                strSetting = gf_GetRegSetting(gs_BQKey, "frmEmailSettings", "DeliveryMethod", "")
+                                If strSetting <> "" Then
+                                    Select Case UCase(strSetting)
                                         Case "NETWORK"
                                             smtpMail.DeliveryMethod = SmtpDeliveryMethod.Network
                                         Case "SPECIFIED PICKUP DIRECTORY"
@@ -347,22 +347,22 @@ Partial Module mdlGproc
                                     End Select
 
                                 End If
-                                stremailPN = gf_GetRegSetting(gs_BQKey, "frmEmailSettings", "Authentication", "")
-                                If stremailPN <> "" Then
-                                    Select Case UCase(stremailPN)
+                                strSetting = gf_GetRegSetting(gs_BQKey, "frmEmailSettings", "Authentication", "")
+                                If strSetting <> "" Then
+                                    Select Case UCase(strSetting)
                                         Case "ANONYMOUS"
                                             smtpMail.UseDefaultCredentials = True
                                         Case "BASIC"
                                             smtpMail.UseDefaultCredentials = False
-                                            stremailPN = gf_GetRegSetting(gs_BQKey, "frmEmailSettings", "UserName", "")
-                                            If stremailPN <> "" Then
-                                                networkCred.UserName = stremailPN
+                                            strSetting = gf_GetRegSetting(gs_BQKey, "frmEmailSettings", "UserName", "")
+                                            If strSetting <> "" Then
+                                                networkCred.UserName = strSetting
                                             End If
-                                            stremailPN = gf_GetRegSetting(gs_BQKey, "frmEmailSettings", "UserPassword", "")
-                                            If stremailPN <> "" Then
+                                            strSetting = gf_GetRegSetting(gs_BQKey, "frmEmailSettings", "UserPassword", "")
+                                            If strSetting <> "" Then
                                                 ' The password is stored encrypted and decrypted
                                                 ' only when building the credential.
-                                                networkCred.Password = DoDecrypt(stremailPN)
+                                                networkCred.Password = DoDecrypt(strSetting)
                                             End If
                                             smtpMail.Credentials = networkCred
                                         Case "NTLM"
@@ -378,14 +378,14 @@ Partial Module mdlGproc
                             End If
                         End If
 
-                        stremailPN = gf_GetRegSetting("ET100", "frmEmailSettings", "UseSSL", "")
-                        smtpMail.EnableSsl = CBool(stremailPN)
+                        strSetting = gf_GetRegSetting("ET100", "frmEmailSettings", "UseSSL", "")
+                        smtpMail.EnableSsl = CBool(strSetting)
 
                         ' The host is assigned again outside the Authenticate branch, so the
                         ' stored server is used even when authentication settings are off.
-                        stremailPN = gf_GetRegSetting(gs_BQKey, "frmEmailSettings", "SMTPServer", "")
-                        If stremailPN <> "" Then
-                            smtpMail.Host = stremailPN.Trim
+                        strSetting = gf_GetRegSetting(gs_BQKey, "frmEmailSettings", "SMTPServer", "")
+                        If strSetting <> "" Then
+                            smtpMail.Host = strSetting.Trim
                         End If
                         Try
                             frmStatus.UltraLabel1.Text = "Sending user information..."

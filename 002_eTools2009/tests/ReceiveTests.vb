@@ -395,7 +395,7 @@ Public Class ReceiveTests
         f.cmdSaveSettings.PerformClick()
         Assert.Equal(sFolder, gf_GetRegSetting(gs_BQKey, "GENERAL", "FOLDER_LOC"))
         Assert.Equal("1", gf_GetRegSetting(gs_BQKey, "GENERAL", "Automatically_Download"))
-        Assert.Equal(sFolder, gs_DllPath)
+        Assert.Equal(sFolder, gs_DownloadFolder)
         Assert.Equal(sFolder, f.File1.Path)
 
         For Each c As CheckBox In checks
