@@ -153,7 +153,7 @@ Public Class DatabaseTests
         MariaDb("DROP DATABASE etools_a_v9;")
     End Sub
 
-    ' Issue 4: the start-up reads and Refresh's count of unsent time entries in a date range, on
+    ' The start-up reads and Refresh's count of unsent time entries in a date range, on
     ' both back ends (the catalog holds one entry more).
     <Fact>
     Public Sub RefreshCountsTheEntriesOfADateRangeOnBothBackEnds()

@@ -86,10 +86,10 @@ Public Class SendOtherTests
     End Function
 
     ' The fields between <tag> and <tag/>, or Nothing when the section is absent.
-    Private Shared Function Fields(ByVal file As String, ByVal tag As String) As String()
-        Dim a As Integer = file.IndexOf("<" & tag & ">"), b As Integer = file.IndexOf("<" & tag & "/>")
+    Private Shared Function Fields(ByVal text As String, ByVal tag As String) As String()
+        Dim a As Integer = text.IndexOf("<" & tag & ">"), b As Integer = text.IndexOf("<" & tag & "/>")
         If a < 0 Then Return Nothing
-        Dim s As String = file.Substring(a + tag.Length + 3, b - a - tag.Length - 4)
+        Dim s As String = text.Substring(a + tag.Length + 3, b - a - tag.Length - 4)
         Return If(s = "", New String() {}, s.Split(ChrW(9)))
     End Function
 
@@ -113,12 +113,12 @@ Public Class SendOtherTests
             Assert.True(Column("EmpNSS").Hidden)
             Assert.Equal("Last Name", Column("EmpLName").Header.Caption)
 
-            Dim file = SaveFile(f, d)
-            Dim ev = Fields(file, "EV")
+            Dim text = SaveFile(f, d)
+            Dim ev = Fields(text, "EV")
             Assert.Equal(56, ev.Length)
             Assert.Equal({"E1", "Ann", "Adams", "20", "0", "pw1"}, {ev(0), ev(2), ev(4), ev(15), ev(18), ev(34)})
-            Assert.Equal({"0", "E1", "s1", "1", "E1", "s2"}, Fields(file, "S"))
-            Assert.Null(Fields(file, "C"))
+            Assert.Equal({"0", "E1", "s1", "1", "E1", "s2"}, Fields(text, "S"))
+            Assert.Null(Fields(text, "C"))
         End Using
     End Sub
 
@@ -138,11 +138,11 @@ Public Class SendOtherTests
             Assert.Equal({"C1", "C3"}, t.Rows.Cast(Of DataRow).Select(Function(r) CStr(r("ClientID"))).ToArray())
             Assert.True(Column("ClientStreet").Hidden)
 
-            Dim file = SaveFile(f, d)
-            Dim c = Fields(file, "C")
+            Dim text = SaveFile(f, d)
+            Dim c = Fields(text, "C")
             Assert.Equal(72, c.Length)
             Assert.Equal({"C1", "Acme", "1 Main", "NY", "Net 30", "United States", "C3"}, {c(0), c(1), c(12), c(15), c(28), c(29), c(36)})
-            Dim cc = Fields(file, "CC")
+            Dim cc = Fields(text, "CC")
             Assert.Equal(23, cc.Length)
             Assert.Equal({"K1", "C1", "Kay"}, {cc(0), cc(1), cc(5)})
         End Using
@@ -166,11 +166,11 @@ Public Class SendOtherTests
             Assert.Equal(" Selected Records = 1", f.LblExpense.Text)
             Assert.Equal("X1", View(f).Rows.Cast(Of DataRow).Single()("ExpID"))
 
-            Dim file = SaveFile(f, d)
-            Assert.Equal({"AG2", "Ops", "0"}, Fields(file, "AG"))
-            Assert.Equal({"ad2", "A2", "AG2"}, Fields(file, "AGD"))
-            Assert.Null(Fields(file, "A"))
-            Dim e = Fields(file, "E")
+            Dim text = SaveFile(f, d)
+            Assert.Equal({"AG2", "Ops", "0"}, Fields(text, "AG"))
+            Assert.Equal({"ad2", "A2", "AG2"}, Fields(text, "AGD"))
+            Assert.Null(Fields(text, "A"))
+            Dim e = Fields(text, "E")
             Assert.Equal(20, e.Length)
             Assert.Equal({"X1", "Travel", "5", "-1"}, {e(0), e(3), e(4), e(6)})
         End Using
@@ -192,13 +192,13 @@ Public Class SendOtherTests
             Assert.Equal(2, View(f).Rows.Count)
             Assert.Equal("Group ID", Column("XGID").Header.Caption)
 
-            Dim file = SaveFile(f, d)
-            Dim a = Fields(file, "A")
+            Dim text = SaveFile(f, d)
+            Dim a = Fields(text, "A")
             Assert.Equal(20, a.Length)
             Assert.Equal({"A2", "0", "Admin"}, {a(0), a(3), a(7)})
-            Assert.Equal({"XG1", "Trips", "XG2", "Food"}, Fields(file, "XG"))
-            Assert.Equal({"xd1", "X1", "XG1", "xd2", "X2", "XG2"}, Fields(file, "XGD"))
-            Assert.Null(Fields(file, "E"))
+            Assert.Equal({"XG1", "Trips", "XG2", "Food"}, Fields(text, "XG"))
+            Assert.Equal({"xd1", "X1", "XG1", "xd2", "X2", "XG2"}, Fields(text, "XGD"))
+            Assert.Null(Fields(text, "E"))
         End Using
     End Sub
 
@@ -215,17 +215,17 @@ Public Class SendOtherTests
             Assert.Equal("P1", View(f).Rows.Cast(Of DataRow).Single()("ProjectID"))
             Assert.Equal("SFS ID", Column("FSID").Header.Caption)
 
-            Dim file = SaveFile(f, d)
-            Dim p = Fields(file, "P")
+            Dim text = SaveFile(f, d)
+            Dim p = Fields(text, "P")
             Assert.Equal(75, p.Length)
             Assert.Equal({"P1", "Bridge", "C1", "Active", "F1", "EF1", "B1", "Net 60", "United States"}, {p(0), p(4), p(10), p(12), p(31), p(33), p(34), p(39), p(40)})
-            Assert.Equal({"F1", "Std", "Active", ""}, Fields(file, "F"))
-            Assert.Equal({"fd1", "F1", "A1", "120"}, Fields(file, "FD").Take(4).ToArray())
-            Assert.Equal({"EF1", "ExpStd", "Active", ""}, Fields(file, "EF"))
-            Assert.Equal({"efd1", "EF1", "X1", "9"}, Fields(file, "EFD").Take(4).ToArray())
-            Assert.Equal("B1", Fields(file, "B")(0))
-            Assert.Equal({"ba1", "B1"}, Fields(file, "BA").Take(2).ToArray())
-            Assert.Equal({"be1", "B1", "X1"}, Fields(file, "BE").Take(3).ToArray())
+            Assert.Equal({"F1", "Std", "Active", ""}, Fields(text, "F"))
+            Assert.Equal({"fd1", "F1", "A1", "120"}, Fields(text, "FD").Take(4).ToArray())
+            Assert.Equal({"EF1", "ExpStd", "Active", ""}, Fields(text, "EF"))
+            Assert.Equal({"efd1", "EF1", "X1", "9"}, Fields(text, "EFD").Take(4).ToArray())
+            Assert.Equal("B1", Fields(text, "B")(0))
+            Assert.Equal({"ba1", "B1"}, Fields(text, "BA").Take(2).ToArray())
+            Assert.Equal({"be1", "B1", "X1"}, Fields(text, "BE").Take(3).ToArray())
         End Using
     End Sub
 
@@ -249,11 +249,11 @@ Public Class SendOtherTests
             Assert.Equal(" Selected Records = 1", f.lblEmpctn.Text)
             Assert.Equal("ec1", View(f).Rows.Cast(Of DataRow).Single()("EmployeeControlID"))
 
-            Dim file = SaveFile(f, d)
-            Assert.Equal({"pc2", "P1", "2", "A1", "-1"}, Fields(file, "PC"))
-            Assert.Equal({"L1", "E1", "P1", "A1", "2", "0", "0"}, Fields(file, "AI"))
-            Assert.Equal({"ec1", "E1", "1", "P1", "-1"}, Fields(file, "EC"))
-            Assert.Equal({"L1", "E1", "P1", "A1", "2", "0", "0"}, Fields(file, "EAI"))
+            Dim text = SaveFile(f, d)
+            Assert.Equal({"pc2", "P1", "2", "A1", "-1"}, Fields(text, "PC"))
+            Assert.Equal({"L1", "E1", "P1", "A1", "2", "0", "0"}, Fields(text, "AI"))
+            Assert.Equal({"ec1", "E1", "1", "P1", "-1"}, Fields(text, "EC"))
+            Assert.Equal({"L1", "E1", "P1", "A1", "2", "0", "0"}, Fields(text, "EAI"))
         End Using
     End Sub
 

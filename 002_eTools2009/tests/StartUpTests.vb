@@ -14,7 +14,7 @@ Public Class StartUpTests
         Assert.Equal("Test Co", gs_CoName)
 
         Dim code As Integer = gf_CheckTimeLock(gs_CoName, "ET09E", "eTools", "2009V100")
-        Assert.True(code > 0 AndAlso code <> 999 AndAlso code <> 1000)
+        Assert.True(code > 0 AndAlso code <> gi_TimeLockExpired AndAlso code <> 1000)
         Assert.NotEqual(0, gf_LicKeyCheck60())
         objSplash.Dispose()
     End Sub
