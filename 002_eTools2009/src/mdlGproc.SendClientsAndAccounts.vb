@@ -68,7 +68,7 @@ Partial Module mdlGproc
                     ' fields between the markers.
                     If frmMainUpdate.DefInstance.ChkClientAddress.CheckState = CheckState.Checked Then
 
-                        MyDataClient = MyDataClient & vbTab & rsCl.Item("ClientStreet") & ""   ' BugFix#175 list item missing # - tblAdd.Address,
+                        MyDataClient = MyDataClient & vbTab & rsCl.Item("ClientStreet") & ""
                         MyDataClient = MyDataClient & vbTab & rsCl.Item("ClientStreet2") & ""
                         MyDataClient = MyDataClient & vbTab & rsCl.Item("ClientCity") & ""
                         MyDataClient = MyDataClient & vbTab & rsCl.Item("ClientState") & ""
@@ -157,7 +157,7 @@ Partial Module mdlGproc
 
                     MyDataClient = MyDataClient & vbTab & rsCl.Item("MessageOnInvoice").ToString & ""
 
-                    '#479 write the client id of the parent client when 'tax group (no item tax)' is selected
+                    'write the client id of the parent client when 'tax group (no item tax)' is selected
                     MyDataClient = MyDataClient & vbTab & rsCl.Item("MSTNoItemTax") ' tblcustomers
                     MyDataClient = MyDataClient & vbTab & rsCl.Item("METNoItemTax") ' tblcustomers
 
