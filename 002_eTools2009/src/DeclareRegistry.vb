@@ -12,6 +12,8 @@ Module DeclareRegistry
             mRegKey.Close()
         Catch ex As Exception
             ' Don't handle exception when write to registry fail
+        Finally
+            If Not mRegKey Is Nothing Then mRegKey.Close()
         End Try
     End Sub
 
