@@ -158,11 +158,13 @@ Public Class frmEmailSettings
             OptMAPI.Checked = True
             OptSMTP.Checked = False
             tabTC.Tabs.Item(1).Visible = False
+            gs_EmailUsing = "MAPI"
 
         Else
             OptMAPI.Checked = False
             OptSMTP.Checked = True
             tabTC.Tabs.Item(1).Visible = True
+            gs_EmailUsing = "SMTP"
 
         End If
 
@@ -218,9 +220,10 @@ Public Class frmEmailSettings
 
         Dim SaveDir As FolderBrowserDialog = New FolderBrowserDialog
 
-        SaveDir.ShowDialog()
-
-        txtDirName.Text = SaveDir.SelectedPath
+        If SaveDir.ShowDialog() = DialogResult.OK Then
+            txtDirName.Text = SaveDir.SelectedPath
+        End If
+        SaveDir.Dispose()
     End Sub
 
     Private Sub Label6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
@@ -243,6 +246,7 @@ Public Class frmEmailSettings
         If OptMAPI.Checked = True Then
             gf_SaveRegSetting("ET100", Me.Name, "EmailUsing", "MAPI")
             tabTC.Tabs.Item(1).Visible = False
+            gs_EmailUsing = "MAPI"
         End If
     End Sub
 
@@ -250,6 +254,7 @@ Public Class frmEmailSettings
         If OptSMTP.Checked = True Then
             gf_SaveRegSetting("ET100", Me.Name, "EmailUsing", "SMTP")
             tabTC.Tabs.Item(1).Visible = True
+            gs_EmailUsing = "SMTP"
         End If
     End Sub
 End Class
