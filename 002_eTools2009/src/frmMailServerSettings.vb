@@ -216,6 +216,7 @@ Public Class frmMailServerSettings
 
                     TxtEmailFrom.Select(0, TxtEmailFrom.Text.Length)
                     TxtEmailFrom.Focus()
+                    e.Cancel = True
                     Exit For
                 End If
             Next
