@@ -52,8 +52,8 @@ Partial Public Class frmMainUpdate
             cmbclient2.DataSource = Ws_CFill.Tables("rsCl_CFill")
             System.Windows.Forms.Application.DoEvents()
 
-            cmbexpense1.DataSource = Nothing
-            cmbexpense2.DataSource = Nothing
+            cmbActivity1.DataSource = Nothing
+            cmbActivity2.DataSource = Nothing
             'Build the select statement
             cmbdt.SelectCommand.CommandText = "SELECT Activity.ActivityID,Activity.ActivityDescription FROM Activity ORDER By ActivityID"
             If Not Ws_CFill.Tables("rsAc_CFill") Is Nothing Then
@@ -119,7 +119,7 @@ Partial Public Class frmMainUpdate
             cmbcid2.DataSource = Ws_CFill.Tables("rsCl1_CFill")
             System.Windows.Forms.Application.DoEvents()
 
-            cmbeid2.DataSource = Nothing
+            cmbeid1.DataSource = Nothing
             'Clear Employee ID 2 grid
             cmbeid2.DataSource = Nothing
             'Build the select statement
