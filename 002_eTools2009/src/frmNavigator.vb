@@ -533,6 +533,7 @@ Public Class frmNavigator
 
                     Dim lc_password As String
                     lc_password = lcfrmPrompt.TextBox1.Text.Trim()
+                    lcfrmPrompt.Dispose()
                     ' A blank password skips the check silently, with no permission message.
                     If (lc_password <> "") Then
                         ' The user management screen is checked against the fixed SUPERVISOR
@@ -729,6 +730,7 @@ Public Class frmNavigator
             End Select
 
         Catch ex As Exception
+            gp_ExceptionHandler(ex)
         Finally
             ' Explorer bar events are re-enabled however the command ended, including after an
             ' exception.
@@ -780,6 +782,7 @@ Public Class frmNavigator
 
             End Select
         Catch ex As Exception
+            gp_ExceptionHandler(ex)
         End Try
     End Sub
 
