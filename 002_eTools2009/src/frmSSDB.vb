@@ -94,7 +94,7 @@ Public Class frmSSDB
             Exit Sub
         End If
 
-        If Me.txtUserID.Text.Trim = "" Then
+        If Not Me.chkUseWinAuth.Checked AndAlso Me.txtUserID.Text.Trim = "" Then
             Exit Sub
         End If
 
@@ -115,7 +115,7 @@ Public Class frmSSDB
         Cursor.Current = Cursors.WaitCursor
 
         If cmbServerName.Text.Trim = "" Then Exit Sub
-        If txtUserID.Text.Trim = "" Then Exit Sub
+        If Not chkUseWinAuth.Checked AndAlso txtUserID.Text.Trim = "" Then Exit Sub
 
         Dim cnn As New OleDbConnection
 
@@ -127,9 +127,9 @@ Public Class frmSSDB
             ' CheckState is treated as a Boolean here, so Indeterminate counts as Windows
             ' authentication too.
             If chkUseWinAuth.CheckState Then
-                .ConnectionString = "Provider=SQLOLEDB;Data Source=" & cmbServerName.Text.Trim & ";Initial Catalog=" & cmbDatabaseName.Text.Trim & ";Integrated Security = SSPI;"
+                .ConnectionString = "Provider=SQLOLEDB;Data Source=" & cmbServerName.Text.Trim & ";Initial Catalog=;Integrated Security = SSPI;"
             Else
-                .ConnectionString = "Provider=SQLOLEDB;Data Source=" & cmbServerName.Text.Trim & ";Initial Catalog=" & cmbDatabaseName.Text.Trim & ";User ID=" & Me.txtUserID.Text.Trim & ";Password=" & Me.txtPassword.Text.Trim & ";"
+                .ConnectionString = "Provider=SQLOLEDB;Data Source=" & cmbServerName.Text.Trim & ";Initial Catalog=;User ID=" & Me.txtUserID.Text.Trim & ";Password=" & Me.txtPassword.Text.Trim & ";"
             End If
             .Open()
         End With
@@ -178,7 +178,7 @@ Public Class frmSSDB
             ' contain a table named BQSTable are offered.
             dt1 = cnn.GetOleDbSchemaTable(OleDbSchemaGuid.Tables, New Object() {sDBName, Nothing, "BQSTable", Nothing})
 
-            If dt1.Rows.Count > 0 Then
+            If dt1 IsNot Nothing AndAlso dt1.Rows.Count > 0 Then
                 ' The name is re-read from the row because sDBName was upper-cased only for the
                 ' skip tests, and the list should show the server's own casing.
                 Me.cmbDatabaseName.Items.Add(dt.Rows(i)("CATALOG_NAME").ToString)
