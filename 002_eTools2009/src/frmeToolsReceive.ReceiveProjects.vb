@@ -518,7 +518,7 @@ CONTINUE_MODIFY:
                             End If
 
                             If MyDataArrayClient(X + 55).Trim & "" <> "" Then
-                                sSQL = sSQL & ", ProjectBillSchedRecurrAmt=" & Convert.ToDouble(MyDataArrayClient(X + 55).Trim.Replace(",", "."))
+                                sSQL = sSQL & ", ProjectBillSchedRecurrAmt=" & fp_NumericLiteral(MyDataArrayClient(X + 55).Trim.Replace(",", "."))
                             End If
 
                             If MyDataArrayClient(X + 56).Trim & "" <> "" Then
