@@ -231,6 +231,8 @@ Partial Public Class frmeToolsReceive
 				fp_ReceiveAccountsData(w_frmSendReceive)
 				
 				If fb_ReceiveAccounts = False Then
+					MessageBox.Show("The receive process is stopped!" & vbCrLf & "An error was encountered while receiving Accounts data.", "eTools 2009", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+					Exit Sub
 				End If
 			End If
 			
@@ -562,9 +564,9 @@ SkipEmployeeControl:
 			'VIII. Receive Employeee Control Alloc
 			iECAIBegin = InStr(gs_NetString, "<EAI>")
 			iECAIEnd = InStr(gs_NetString, "<EAI/>")
-			' "<EAI>" is 5 characters, so a difference of 5 means the closing tag follows "<EAI>"
-			' directly.
-			If (iECAIEnd - iECAIBegin) = 5 Then
+			' "<EAI>" is 5 characters, so a difference of 6 means exactly one character separates
+			' the tags and the section has no fields.
+			If (iECAIEnd - iECAIBegin) = 6 Then
 				GoTo SkipEmployeeAllocateItems
 			End If
 			If iECAIBegin > 0 Then
@@ -647,7 +649,8 @@ SkipEmployeeAllocateItems:
 			End If
 		Catch ex As Exception
 			
-			' Any exception ends the import with no message. The Finally block still runs.
+			' Any exception ends the import with a message. The Finally block still runs.
+			MessageBox.Show("The receive process is stopped!" & vbCrLf & ex.Message, "eTools 2009", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
 			Exit Sub
 			
 		Finally
