@@ -285,42 +285,42 @@ Partial Public Class frmeToolsReceive
                                 lRow(0).Item("LastUpdated") = d_Temp
                             End If
 
-                            lrow_Terms = g_dsTC.Tables("TERMS").Select("Name='" & MyDataArrayClient(idx + 28).Trim & "'")
+                            lrow_Terms = g_dsTC.Tables("TERMS").Select("Name='" & MyDataArrayClient(idx + 28).Trim.Replace("'", "''") & "'")
                             If lrow_Terms.Length > 0 Then
                                 ' An unmatched term name keeps the client's existing TermID.
                                 lRow(0).Item("TermID") = lrow_Terms(0).Item("TermID")
                             End If
 
-                            lrow_Terms = g_dsTC.Tables("CURRENCY").Select("Country='" & MyDataArrayClient(idx + 29).Trim & "'")
+                            lrow_Terms = g_dsTC.Tables("CURRENCY").Select("Country='" & MyDataArrayClient(idx + 29).Trim.Replace("'", "''") & "'")
                             If lrow_Terms.Length > 0 Then
                                 ' An unmatched currency keeps the client's existing
                                 ' CurrencyID.
                                 lRow(0).Item("CurrencyID") = lrow_Terms(0).Item("CurrencyID")
                             End If
 
-                            If MyDataArrayClient(idx + 30) & "".Trim.Length > 0 Then
-                                lRow(0).Item("MainServiceTax") = Convert.ToDouble((MyDataArrayClient(idx + 30) & ""))
+                            If (MyDataArrayClient(idx + 30) & "").Trim.Length > 0 Then
+                                lRow(0).Item("MainServiceTax") = Convert.ToDouble((MyDataArrayClient(idx + 30) & "").Trim)
                             End If
-                            If MyDataArrayClient(idx + 31) & "".Trim.Length > 0 Then
-                                lRow(0).Item("MainExpenseTax") = Convert.ToDouble((MyDataArrayClient(idx + 31) & ""))
+                            If (MyDataArrayClient(idx + 31) & "").Trim.Length > 0 Then
+                                lRow(0).Item("MainExpenseTax") = Convert.ToDouble((MyDataArrayClient(idx + 31) & "").Trim)
                             End If
                             ' NoTax is reset to 0 on every overwritten record, whatever it
                             ' held before.
                             lRow(0).Item("NoTax") = 0
 
                             If MyDataArrayClient(idx + 32).Trim.Length > 0 Then
-                                lRow(0).Item("ClientMemo") = (MyDataArrayClient(idx + 32).Replace("'", "''") & "")
+                                lRow(0).Item("ClientMemo") = (MyDataArrayClient(idx + 32) & "")
                             End If
                             If MyDataArrayClient(idx + 33).Trim.Length > 0 Then
-                                lRow(0).Item("MessageOnInvoice") = (MyDataArrayClient(idx + 33).Replace("'", "''") & "")
+                                lRow(0).Item("MessageOnInvoice") = (MyDataArrayClient(idx + 33) & "")
                             End If
 
                             If MyDataArrayClient(idx + 34).Trim.Length > 0 Then
-                                lRow(0).Item("MSTNoItemTax") = (MyDataArrayClient(idx + 34).Replace("'", "''") & "")
+                                lRow(0).Item("MSTNoItemTax") = (MyDataArrayClient(idx + 34) & "")
                             End If
 
                             If MyDataArrayClient(idx + 35).Trim.Length > 0 Then
-                                lRow(0).Item("METNoItemTax") = (MyDataArrayClient(idx + 35).Replace("'", "''") & "")
+                                lRow(0).Item("METNoItemTax") = (MyDataArrayClient(idx + 35) & "")
                             End If
 
                             ' EndEdit commits the proposed values to the row, so Update sees
@@ -442,39 +442,39 @@ Partial Public Class frmeToolsReceive
                         dnRow.Item("LastUpdated") = d_Temp
                     End If
 
-                    lrow_Terms = g_dsTC.Tables("TERMS").Select("Name='" & MyDataArrayClient(idx + 28).Trim & "'")
+                    lrow_Terms = g_dsTC.Tables("TERMS").Select("Name='" & MyDataArrayClient(idx + 28).Trim.Replace("'", "''") & "'")
                     If lrow_Terms.Length > 0 Then
                         ' An unmatched term name leaves TermID at the column's default.
                         dnRow.Item("TermID") = lrow_Terms(0).Item("TermID")
                     End If
 
-                    lrow_Terms = g_dsTC.Tables("CURRENCY").Select("Country='" & MyDataArrayClient(idx + 29).Trim & "'")
+                    lrow_Terms = g_dsTC.Tables("CURRENCY").Select("Country='" & MyDataArrayClient(idx + 29).Trim.Replace("'", "''") & "'")
                     If lrow_Terms.Length > 0 Then
                         dnRow.Item("CurrencyID") = lrow_Terms(0).Item("CurrencyID")
                     End If
 
-                    If MyDataArrayClient(idx + 30) & "".Trim.Length > 0 Then
-                        dnRow.Item("MainServiceTax") = Convert.ToDouble((MyDataArrayClient(idx + 30) & ""))
+                    If (MyDataArrayClient(idx + 30) & "").Trim.Length > 0 Then
+                        dnRow.Item("MainServiceTax") = Convert.ToDouble((MyDataArrayClient(idx + 30) & "").Trim)
                     End If
-                    If MyDataArrayClient(idx + 31) & "".Trim.Length > 0 Then
-                        dnRow.Item("MainExpenseTax") = Convert.ToDouble((MyDataArrayClient(idx + 31) & ""))
+                    If (MyDataArrayClient(idx + 31) & "").Trim.Length > 0 Then
+                        dnRow.Item("MainExpenseTax") = Convert.ToDouble((MyDataArrayClient(idx + 31) & "").Trim)
                     End If
                     ' New records always start with NoTax set to 0.
                     dnRow.Item("NoTax") = 0
 
                     If MyDataArrayClient(idx + 32).Trim.Length > 0 Then
-                        dnRow.Item("ClientMemo") = (MyDataArrayClient(idx + 32).Replace("'", "''") & "")
+                        dnRow.Item("ClientMemo") = (MyDataArrayClient(idx + 32) & "")
                     End If
                     If MyDataArrayClient(idx + 33).Trim.Length > 0 Then
-                        dnRow.Item("MessageOnInvoice") = (MyDataArrayClient(idx + 33).Replace("'", "''") & "")
+                        dnRow.Item("MessageOnInvoice") = (MyDataArrayClient(idx + 33) & "")
                     End If
 
                     If MyDataArrayClient(idx + 34).Trim.Length > 0 Then
-                        dnRow.Item("MSTNoItemTax") = (MyDataArrayClient(idx + 34).Replace("'", "''") & "")
+                        dnRow.Item("MSTNoItemTax") = (MyDataArrayClient(idx + 34) & "")
                     End If
 
                     If MyDataArrayClient(idx + 35).Trim.Length > 0 Then
-                        dnRow.Item("METNoItemTax") = (MyDataArrayClient(idx + 35).Replace("'", "''") & "")
+                        dnRow.Item("METNoItemTax") = (MyDataArrayClient(idx + 35) & "")
                     End If
 
                     ' ADD NEW RECORD TO CLIENT TABLE
