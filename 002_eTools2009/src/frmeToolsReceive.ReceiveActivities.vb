@@ -109,7 +109,7 @@ Partial Public Class frmeToolsReceive
                         If MyDataArrayClient(l_Row + 10).Trim & "" <> "" Then dRowEdit(0)("AC_BillRate") = MyDataArrayClient(l_Row + 10).Trim
                         If MyDataArrayClient(l_Row + 11).Trim & "" <> "" Then dRowEdit(0)("IsInActive") = MyDataArrayClient(l_Row + 11).Trim
                         If MyDataArrayClient(l_Row + 12).Trim & "" <> "" Then dRowEdit(0)("AC_MinHours") = MyDataArrayClient(l_Row + 12).Trim
-                        If MyDataArrayClient(l_Row + 13).Trim & "" <> "" Then dRowEdit(0)("AC_Memo") = MyDataArrayClient(l_Row + 13).Trim.Replace("'", "''")
+                        If MyDataArrayClient(l_Row + 13).Trim & "" <> "" Then dRowEdit(0)("AC_Memo") = MyDataArrayClient(l_Row + 13).Trim
                         If MyDataArrayClient(l_Row + 14).Trim & "" <> "" Then dRowEdit(0)("IncomeAccountID") = MyDataArrayClient(l_Row + 14).Trim
                         If MyDataArrayClient(l_Row + 15).Trim & "" <> "" Then dRowEdit(0)("ExpenseAccountID") = MyDataArrayClient(l_Row + 15).Trim
                         If MyDataArrayClient(l_Row + 16).Trim & "" <> "" Then dRowEdit(0)("OTBR") = MyDataArrayClient(l_Row + 16).Trim
@@ -142,7 +142,7 @@ Partial Public Class frmeToolsReceive
                     If MyDataArrayClient(l_Row + 10).Trim & "" <> "" Then newActivityRow("AC_BillRate") = MyDataArrayClient(l_Row + 10).Trim
                     If MyDataArrayClient(l_Row + 11).Trim & "" <> "" Then newActivityRow("IsInActive") = MyDataArrayClient(l_Row + 11).Trim
                     If MyDataArrayClient(l_Row + 12).Trim & "" <> "" Then newActivityRow("AC_MinHours") = MyDataArrayClient(l_Row + 12).Trim
-                    If MyDataArrayClient(l_Row + 13).Trim & "" <> "" Then newActivityRow("AC_Memo") = MyDataArrayClient(l_Row + 13).Trim.Replace("'", "''")
+                    If MyDataArrayClient(l_Row + 13).Trim & "" <> "" Then newActivityRow("AC_Memo") = MyDataArrayClient(l_Row + 13).Trim
                     If MyDataArrayClient(l_Row + 14).Trim & "" <> "" Then newActivityRow("IncomeAccountID") = MyDataArrayClient(l_Row + 14).Trim
                     If MyDataArrayClient(l_Row + 15).Trim & "" <> "" Then newActivityRow("ExpenseAccountID") = MyDataArrayClient(l_Row + 15).Trim
                     If MyDataArrayClient(l_Row + 16).Trim & "" <> "" Then newActivityRow("OTBR") = MyDataArrayClient(l_Row + 16).Trim
