@@ -180,7 +180,7 @@ Module mdlGCustomLabels
                         If Not IsDBNull(rsLocal.Item("cFieldCaption")) And rsLocal.Item("cFieldCaption") & "" <> "" Then
                             gs_ClientContact_CusLabels(0) = rsLocal.Item("cFieldCaption")
                         Else
-                            gs_ClientContact_CusLabels(0) = "Client"
+                            gs_ClientContact_CusLabels(0) = "Client Contact"
                         End If
                 End Select
             Loop
