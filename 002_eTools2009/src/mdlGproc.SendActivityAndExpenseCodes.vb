@@ -134,6 +134,8 @@ Err_BatchActivities:
         If Err.Number = 94 Then Resume Next
 
         MsgBox("Error No: " & Err.Number & " Occurred in Sending Activity Information. ", MsgBoxStyle.OkOnly, "Error")
+        If Not MyReader Is Nothing Then MyReader.Close()
+        If Not MyCommand Is Nothing Then MyCommand.Dispose()
         fb_DataOK = False
         Exit Sub
     End Sub
@@ -224,6 +226,7 @@ Err_BatchActivities:
 Err_BatchExpenses:
         ' Unlike the activity handler, type mismatch (13) also resumes here. A non-numeric expense
         ' multiplier therefore does not end the section.
+        If Err.Number = 13 Then MyDataExpense = MyDataExpense + vbTab
         If Err.Number = 94 Or Err.Number = 13 Then Resume Next
 
         MsgBox("Error No: " & Err.Number & " Occurred in Sending Expense Information. ", MsgBoxStyle.OkOnly, "Error")
