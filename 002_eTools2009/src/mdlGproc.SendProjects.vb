@@ -35,6 +35,8 @@ Partial Module mdlGproc
 		' Any failure shows the error number and sets fb_DataOK to False. This includes query,
 		' conversion and write errors.
 		On Error GoTo L0
+		Dim cmd As OleDbCommand = Nothing
+		Dim reader As OleDbDataReader = Nothing
 
 		' The query is rebuilt only when the data is dirty. Otherwise the sSQLPr from an earlier
 		' build is reused.
@@ -48,8 +50,8 @@ Partial Module mdlGproc
 			iCount = 0
 			Dim drRows() As DataRow
 			Dim strData As String
-			Dim cmd As New OleDbCommand(sSQLPr, mdlGMain.cnGlobal)
-			Dim reader As OleDbDataReader = cmd.ExecuteReader()
+			cmd = New OleDbCommand(sSQLPr, mdlGMain.cnGlobal)
+			reader = cmd.ExecuteReader()
 
 			MyDataProject = ""
 			' All projects share one string, so the whole section goes out as a single WriteLine.
@@ -217,6 +219,8 @@ Partial Module mdlGproc
 		Exit Sub
 
 L0:
+		If reader IsNot Nothing Then reader.Close()
+		If cmd IsNot Nothing Then cmd.Dispose()
 		MsgBox("Error No: " & CStr(Err.Number) & " Occurred in Sending Project Information. ", MsgBoxStyle.OkOnly, "Error")
 		fb_DataOK = False
 
