@@ -25,9 +25,10 @@ Partial Module mdlGproc
     ''' Packs labour fee schedules into an &lt;F&gt; block in MyDataFeeSchedule and their detail
     ''' rows into an &lt;FD&gt; block in MyDataFeeSchDetail, reporting progress on objProg. Nothing
     ''' is packed when ChkProject is checked or ChkFSPR is unchecked. fb_DataOK is set True on the
-    ''' way out.
+    ''' way out, or False when packing stops on an error other than 94.
     ''' </summary>
     Public Sub fp_sendFeeSchedule(ByRef objProg As frmSendReceive)
+        Dim adoOpenRs As OleDbDataReader = Nothing
         On Error GoTo Proc_Error
 
         If frmMainUpdate.DefInstance.ChkProject.CheckState = CheckState.Checked Then
@@ -50,6 +51,7 @@ Partial Module mdlGproc
                 iCount = 0
                 adoCmd = New OleDbCommand(sSQLFSID, cnGlobal)
                 adoRs = adoCmd.ExecuteReader
+                adoOpenRs = adoRs
                 MyDataFeeSchedule = ""
                 ' Every field and the closing tag are preceded by a tab, and rows have no
                 ' separator of their own. For one row 7, Std, A, Q9 the block is
@@ -91,6 +93,7 @@ Proc_SkipFeeSchedule:
                 iCount = 0
                 adoCmd = New OleDbCommand(sSQLFSD, cnGlobal)
                 adoRs = adoCmd.ExecuteReader
+                adoOpenRs = adoRs
                 MyDataFeeSchDetail = ""
                 ' Each detail row is 14 fields, ending with the employee group type appended
                 ' below.
@@ -176,10 +179,11 @@ Proc_Error:
         Else
             MsgBox("Error number " & CStr(Err.Number) & " Occurred in sending Fee Schedule Information. ", MsgBoxStyle.OkOnly, "Error")
             fb_DataOK = False
-            Resume 1001
+            Resume 1000
         End If
 1000:
         On Error Resume Next
+        If Not adoOpenRs Is Nothing Then adoOpenRs.Close()
 
         Exit Sub
     End Sub
@@ -191,6 +195,7 @@ Proc_Error:
     ''' </summary>
     Public Sub fp_SendExpFeeSchedule(ByRef objProg As frmSendReceive)
 
+        Dim adoOpenRs As OleDbDataReader = Nothing
         On Error GoTo Proc_Error
         If frmMainUpdate.DefInstance.ChkProject.CheckState = CheckState.Checked Then
             GoTo Proc_SkipFeeSchedule
@@ -210,6 +215,7 @@ Proc_Error:
                 iCount = 0
                 adoCmd = New OleDbCommand(sSqlEFSID, cnGlobal)
                 adoRs = adoCmd.ExecuteReader
+                adoOpenRs = adoRs
                 MyDataEFeeSchedule = ""
                 MyDataEFeeSchedule = MyDataEFeeSchedule & "<EF>"
                 Do While adoRs.Read
@@ -247,6 +253,7 @@ Proc_SkipFeeSchedule:
                 iCount = 0
                 adoCmd = New OleDbCommand(sSqlEFSD, cnGlobal)
                 adoRs = adoCmd.ExecuteReader
+                adoOpenRs = adoRs
                 MyDataEFeeSchDetail = ""
                 MyDataEFeeSchDetail = MyDataEFeeSchDetail & "<EFD>"
                 Do While adoRs.Read
@@ -325,10 +332,11 @@ Proc_Error:
         Else
             MsgBox("Error number " & CStr(Err.Number) & " Occurred in sending Fee Schedule Information. ", MsgBoxStyle.OkOnly, "Error")
             fb_DataOK = False
-            Resume 1001
+            Resume 1000
         End If
 1000:
         On Error Resume Next
+        If Not adoOpenRs Is Nothing Then adoOpenRs.Close()
 
         Exit Sub
     End Sub
