@@ -215,6 +215,9 @@ L3:
         If Err.Number = 94 Then
             Resume Next
         End If
+        If MyDataReader IsNot Nothing Then MyDataReader.Close()
+        If MyDataReaderA IsNot Nothing Then MyDataReaderA.Close()
+        If MyDataReaderE IsNot Nothing Then MyDataReaderE.Close()
         MsgBox("Error number " & Err.Number & " occurred in sending Budget Details Information. ", MsgBoxStyle.OkOnly, "Error")
         fb_DataOK = False
         Resume L4
@@ -349,6 +352,7 @@ L4:
             Return 1
         Finally
             If TheCommand IsNot Nothing Then TheCommand = Nothing
+            If objConnection IsNot Nothing Then objConnection.Close()
         End Try
     End Function
     ''' <summary>
