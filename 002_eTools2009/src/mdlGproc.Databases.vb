@@ -78,7 +78,7 @@ Partial Module mdlGproc
             lcmd_Security = Nothing
         Catch ex As Exception
             strErrMsg = ex.Message & vbCrLf & "(" & ex.StackTrace & ")" & vbCrLf
-            gf_setSecuritySettings = 1
+            lint_Flag = 1
         Finally
             If Not lrs_Security Is Nothing Then lrs_Security.Close()
             If Not lcmd_Security Is Nothing Then lcmd_Security.Dispose()
@@ -129,6 +129,8 @@ CheckVersion:
             sDbVersionNum = "Unknown"
         End If
         If sDbVersionNum.Trim <> "10.00" Then
+            gf_checkversion3SQL = False
+            Exit Function
         Else
             GoTo CorrectVersion
         End If
@@ -180,7 +182,11 @@ DbError:
                 gs_DBPassword = DoDecrypt(gs_DBPassword)
                 gs_ConnectString = "Provider=SQLOLEDB;Data Source=" & Trim(gs_ServerName) & ";" & "Initial Catalog=" & Trim(gs_InitialCatalog) & ";" & _
                                     "User ID=" & Trim(gs_DBUserid) & ";Password=" & Trim(gs_DBPassword)
-
+                rs_temp.Close()
+                lCon.Close()
+                If cnGlobal.State = ConnectionState.Open Then cnGlobal.Close()
+                cnGlobal.ConnectionString = gs_ConnectString
+                cnGlobal.Open()
                 GoTo CheckVersion
             Loop
 
@@ -371,18 +377,19 @@ EventExitSub:
                     gp_WritetoReg("Software\BRINOMEX\" & gs_BQKey, "DataProvider", ("SQL"))
                 End If
                 verNum = ValidateDataFile(fs_dbdir)
+                fp_OpenAccessDB = verNum
                 System.Windows.Forms.Application.DoEvents()
 
-                sDataBase = gs_DBDir
+                sDataBase = fs_dbdir
                 gs_DBDir = fs_dbdir
-                ' A result of 0 restores the earlier database. The extension tested below is still
-                ' the newly chosen file's, so a rejected SQL choice goes straight to
-                ' fp_OpenDBExit.
+                ' A result of 0 restores the earlier database. The provider the earlier database
+                ' used decides how it is restored.
                 If verNum = 0 Then
                     gs_DBDir = OrigDb
                     frmeToolsReceive.DefInstance.txtBQFile.Text = OrigDb
                     sDbExt = Right(fs_dbdir.Trim.ToLower, 3)
-                    If sDbExt = "mdb" Then
+                    If sDBDirectory = "JET" Then
+                        gs_DataProvider = ("Jet")
                         gs_DBPwd = gf_GetPwd(gs_DBDir)
                         CheckPassword(gs_DBDir, gs_ConnectString)
                         gs_ConnectString = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & gs_DBDir & ";Jet OLEDB:Database Password=" & gs_DBPwd
@@ -393,6 +400,10 @@ EventExitSub:
                         sDataBase = gs_DBDir
                         gs_TempDBDir = gs_DBDir
                     Else
+                        gp_WritetoReg("Software\BRINOMEX\" & gs_BQKey, "DataProvider", ("SQL"))
+                        cnGlobal.Close()
+                        gp_GetDBInfo("REG")
+                        gp_GetCompanyInfo()
                         GoTo fp_OpenDBExit
                     End If
                 End If
@@ -402,7 +413,7 @@ EventExitSub:
                 End If
 
                 gp_WritetoReg("software\BRINOMEX\" & gs_BQKey, "Database", gs_TempDBDir)
-                gp_WritetoReg("software\BRINOMEX\" & gs_BQKey, "DataProvider", ("JET"))
+                gp_WritetoReg("software\BRINOMEX\" & gs_BQKey, "DataProvider", IIf(gs_DataProvider.ToUpper = "SQL", "SQL", "JET"))
                 gs_SecurityOn = isSecurityOn()
                 If (cnGlobal.State = ConnectionState.Closed) Then
                     cnGlobal.Open()
@@ -413,8 +424,8 @@ EventExitSub:
                 frmNavigator.DefInstance.StatusStrip1.Items(0).Text = gs_DBDir
                 frmPassword.DefInstance.Hide()
                 frmPassword.DefInstance.ShowDialog()
-                ' gs_DBDir points at the new file only while the labels, navigator and password
-                ' dialog run. It then returns to the value saved in sDataBase.
+                ' gs_DBDir points at the new file while the labels, navigator and password
+                ' dialog run. It then takes the value saved in sDataBase, the file now open.
                 gs_DBDir = sDataBase
             End If
         End If
