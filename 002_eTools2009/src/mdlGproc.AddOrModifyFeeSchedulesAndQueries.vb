@@ -39,7 +39,7 @@ Partial Module mdlGproc
         ' line points to an expense group instead of an expense.
         If MyDataBudgetE(pliIndex + 2).Trim & "" <> "" Then
             ldrBE("ExpID") = MyDataBudgetE(pliIndex + 2).Trim
-        ElseIf MyDataBudgetE(pliIndex + 2) = "" AndAlso MyDataBudgetE(pliIndex + 10).Trim <> "" Then
+        ElseIf MyDataBudgetE(pliIndex + 2).Trim = "" AndAlso MyDataBudgetE(pliIndex + 10).Trim <> "" Then
             ldrBE("ExpID") = System.DBNull.Value
         End If
 
