@@ -163,11 +163,13 @@ Partial Friend Module mdlGproc
                                     ' returns -1 and Substring throws; the local Catch reports it
                                     ' and the Employee count stays.
                                     str_SQL = "SELECT COUNT(*) " & sSQLSec.Substring(sSQLSec.IndexOf("FROM"))
+                                    ' Reuses cmdCount and its connection, so this has to run before
+                                    ' cmdCount is cleared.
+                                    cmdCount.CommandText = str_SQL
+                                    rsSecCount = cmdCount.ExecuteScalar()
+                                Else
+                                    rsSecCount = 0
                                 End If
-                                ' Reuses cmdCount and its connection, so this has to run before
-                                ' cmdCount is cleared.
-                                cmdCount.CommandText = str_SQL
-                                rsSecCount = cmdCount.ExecuteScalar()
 
 
                             Catch ex As Exception
@@ -291,6 +293,7 @@ Partial Friend Module mdlGproc
                             End While
 
                             rsAcctCount = i
+                            RS.Close()
                         End If
 
                         cmdSQL = Nothing
@@ -359,6 +362,7 @@ Partial Friend Module mdlGproc
                             End While
 
                             rsAcctCount = i
+                            RS.Close()
                         End If
 
                         cmdSQL = Nothing
@@ -650,6 +654,7 @@ Partial Friend Module mdlGproc
                             End While
 
                             rsAcctCount = i
+                            RS.Close()
                         End If
 
                         cmdSQL = Nothing
@@ -705,6 +710,7 @@ Partial Friend Module mdlGproc
                             End While
 
                             rsAcctCount = i
+                            RS.Close()
                         End If
                         cmdSQL = Nothing
 
