@@ -190,6 +190,8 @@ SendExpGrpErr:
         MsgBox("Error number " & Err.Number & " Occurred in sending Expense Group Information. ", MsgBoxStyle.OkOnly, "Error")
         fb_DataOK = False
         On Error Resume Next
+        If lmyRead IsNot Nothing Then lmyRead.Close()
+        If oleRead IsNot Nothing Then oleRead.Dispose()
     End Sub
 
 End Module
