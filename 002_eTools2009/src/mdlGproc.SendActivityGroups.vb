@@ -31,6 +31,8 @@ Partial Module mdlGproc
         Dim drAGID As OleDb.OleDbDataReader
         Dim cmdAD As OleDb.OleDbCommand
         Dim drAD As OleDb.OleDbDataReader
+        Dim cmdActv As OleDb.OleDbCommand
+        Dim drActv As OleDb.OleDbDataReader
 
 
         iagCount = 0
@@ -129,8 +131,6 @@ Partial Module mdlGproc
 
         If sSQLAc <> "" And (frmMainUpdate.DefInstance.ChkActivity.CheckState = System.Windows.Forms.CheckState.Unchecked) Then
             If rsACCount > 0 Then
-                Dim cmdActv As OleDb.OleDbCommand
-                Dim drActv As OleDb.OleDbDataReader
 
                 iCount = 0
 
@@ -221,6 +221,8 @@ ErrHandler:
         ' Error 94 (invalid use of Null) resumes at the next statement, so the export carries on
         ' without that value.
         If Err.Number = 94 Then Resume Next
+        If Not drActv Is Nothing Then drActv.Close()
+        If Not cmdActv Is Nothing Then cmdActv.Dispose()
         MsgBox("Error number " & Err.Number & " Occurred in sending Activity Group Information. ", MsgBoxStyle.OkOnly, "Error")
         fb_DataOK = False
         On Error Resume Next
