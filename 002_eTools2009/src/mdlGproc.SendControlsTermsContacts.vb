@@ -39,6 +39,7 @@ Partial Module mdlGproc
                 iCount = 0
                 Dim rsFixed = New OleDbCommand(sSQLPC, cnGlobal)
                 Dim DR = rsFixed.ExecuteReader
+                Try
 
                 MyDataPC = ""
                 ' All records share one line, with every field tab-separated and no marker between
@@ -70,6 +71,10 @@ Partial Module mdlGproc
                 OutputStream.WriteLine(MyDataPC)
                 DR.Close()
                 DR = Nothing
+                Finally
+                    If DR IsNot Nothing Then DR.Close()
+                    rsFixed.Dispose()
+                End Try
             End If
 
             'now add the project control allocate items records
@@ -99,7 +104,7 @@ Partial Module mdlGproc
                         MyDataPC += vbTab & DR("IsExpense") & ""
                         MyDataPC += vbTab & DR("IsItemGroup") & ""
                         iCount = iCount + 1
-                        objProg.UltraLabel1.Text = "Writing  Allocate Items/Project Control " & iCount & " of " & rsPCCount
+                        objProg.UltraLabel1.Text = "Writing  Allocate Items/Project Control " & iCount & " of " & objProg.UltraProgressBar1.Maximum
                         objProg.UltraProgressBar1.Value = iCount
                         objProg.Refresh()
                         Application.DoEvents()
@@ -191,7 +196,7 @@ Partial Module mdlGproc
                             MyDataPC += vbTab & DR("IsExpense") & ""
                             MyDataPC += vbTab & DR("IsItemGroup") & ""
                             iCount = iCount + 1
-                            objProg.UltraLabel1.Text = "Writing Allocate Items/Employee Control " & iCount & " of " & rsECCount
+                            objProg.UltraLabel1.Text = "Writing Allocate Items/Employee Control " & iCount & " of " & objProg.UltraProgressBar1.Maximum
                             objProg.UltraProgressBar1.Value = iCount
                             objProg.Refresh()
                             Application.DoEvents()
@@ -200,6 +205,9 @@ Partial Module mdlGproc
                         OutputStream.WriteLine(MyDataPC)
                         DR.Close()
                         DR = Nothing
+                        rseAI.Dispose()
+                    Else
+                        DR.Close()
                         rseAI.Dispose()
                     End If
                 End If
@@ -224,8 +232,8 @@ Partial Module mdlGproc
                 iCount = 0
                 Dim rsTR = New OleDbCommand(sSQLTR, cnGlobal)
                 Dim DR = rsTR.ExecuteReader
-                ' MyDataTER is not cleared first, so this block is appended after whatever an
-                ' earlier call left in it.
+                ' MyDataTER is cleared first, so only this block is written.
+                MyDataTER = ""
                 MyDataTER = MyDataTER & vbTab & "<TER>"
                 Do While DR.Read
                     Cursor.Current = Cursors.WaitCursor
@@ -300,6 +308,7 @@ Partial Module mdlGproc
                     MyDataCliContact = MyDataCliContact & vbTab & DR("LastUpdated") & ""
                     MyDataCliContact = MyDataCliContact & vbTab & DR("QBLinkID") & ""
                     MyDataCliContact = MyDataCliContact & vbTab & DR("CliConMemo") & ""
+                    iCount = iCount + 1
                     objProg.Refresh()
                     objProg.UltraLabel1.Text = "Writing Client Contact " & iCount & " of " & rsCliContactCount
                     objProg.UltraProgressBar1.Value = iCount
