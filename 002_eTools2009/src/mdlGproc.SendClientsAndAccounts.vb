@@ -185,6 +185,8 @@ Partial Module mdlGproc
 
 ' Any error clears fb_DataOK and shows its number. The caller decides what to do next.
 SendClientError:
+        If Not rsCl Is Nothing Then rsCl.Close()
+        If Not cmdCl Is Nothing Then cmdCl.Dispose()
         fb_DataOK = False
         MsgBox("Error No: " & Err.Number & " Occurred in Sending Client Information. ", MsgBoxStyle.OkOnly, "Error")
 
@@ -236,6 +238,10 @@ SendClientError:
             cmdAcct = Nothing
 
         Catch ex As Exception
+            If Not rs Is Nothing Then rs.Close()
+            If Not cmdAcct Is Nothing Then cmdAcct.Dispose()
+            fb_DataOK = False
+            MsgBox("Error: " & ex.Message & " Occurred in Sending Account Information. ", MsgBoxStyle.OkOnly, "Error")
 
         End Try
 
