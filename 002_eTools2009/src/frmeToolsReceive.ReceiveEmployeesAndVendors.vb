@@ -299,7 +299,7 @@ Partial Public Class frmeToolsReceive
                     dtRow("EmpDepartment") = MyDataArrayEV(lDataCount + 39).Trim
                     dtRow("EmpTitle") = MyDataArrayEV(lDataCount + 40).Trim
                     If (MyDataArrayEV(lDataCount + 41).Trim & "") <> "" Then dtRow("OverheadFactor") = (MyDataArrayEV(lDataCount + 41)) 'OverheadFactor
-                    If (MyDataArrayEV(lDataCount + 42).Trim & "") <> "" Then dtRow("EmpMemo") = MyDataArrayEV(lDataCount + 42).Trim.Replace("'", "''") 'memo
+                    If (MyDataArrayEV(lDataCount + 42).Trim & "") <> "" Then dtRow("EmpMemo") = MyDataArrayEV(lDataCount + 42).Trim 'memo
                     If (MyDataArrayEV(lDataCount + 43).Trim & "") <> "" Then dtRow("EmpDateHired") = MyDataArrayEV(lDataCount + 43).Trim 'EmpDateHired
                     If (MyDataArrayEV(lDataCount + 44).Trim & "") <> "" Then dtRow("EmpDateReleased") = MyDataArrayEV(lDataCount + 44).Trim 'EmpDateReleased
                     If (MyDataArrayEV(lDataCount + 45).Trim & "") <> "" Then dtRow("EmpURL") = MyDataArrayEV(lDataCount + 45).Trim 'EmpURL
