@@ -87,7 +87,7 @@ Partial Module mdlGproc
 
 
         'Get Term
-        sSearchName = "Name='" & MyDataArrayClient(pliIndex + 39).Trim & "'"
+        sSearchName = "Name='" & MyDataArrayClient(pliIndex + 39).Trim.Replace("'", "''") & "'"
         ' When no term matches the name, TermID is left unchanged. g_dsTC must already hold the
         ' TERMS and CURRENCY tables.
         rowsTerm = g_dsTC.Tables("TERMS").Select(sSearchName)
@@ -96,7 +96,7 @@ Partial Module mdlGproc
         End If
 
         'Get Currency
-        sSearchName = "Country='" & MyDataArrayClient(pliIndex + 40).Trim & "'"
+        sSearchName = "Country='" & MyDataArrayClient(pliIndex + 40).Trim.Replace("'", "''") & "'"
         ' When no currency matches the country, CurrencyID is left as it was.
         rowsCurr = g_dsTC.Tables("CURRENCY").Select(sSearchName)
         If rowsCurr.Length > 0 Then
@@ -113,7 +113,7 @@ Partial Module mdlGproc
         irowProject("NoTax") = 0
         irowProject("StopatCtrlHrs") = 0
 
-        If (MyDataArrayClient(pliIndex + 41).Trim & "") <> "" Then irowProject("ProjectMemo") = MyDataArrayClient(pliIndex + 41).Replace("'", "''")
+        If (MyDataArrayClient(pliIndex + 41).Trim & "") <> "" Then irowProject("ProjectMemo") = MyDataArrayClient(pliIndex + 41)
         If (MyDataArrayClient(pliIndex + 42).Trim & "") <> "" Then irowProject("ContractLaborAmount") = MyDataArrayClient(pliIndex + 42).Replace("'", "''")
         If (MyDataArrayClient(pliIndex + 43).Trim & "") <> "" Then irowProject("ContractExpAmount") = MyDataArrayClient(pliIndex + 43).Replace("'", "''")
         If (MyDataArrayClient(pliIndex + 44).Trim & "") <> "" Then irowProject("ProjectCountry") = (MyDataArrayClient(pliIndex + 44).Trim.Replace("'", "")).Replace(",", "")
@@ -130,7 +130,7 @@ Partial Module mdlGproc
         If (MyDataArrayClient(pliIndex + 55).Trim & "") <> "" Then irowProject("ProjectBillSchedRecurrAmt") = MyDataArrayClient(pliIndex + 55).Replace("'", "''")
         If (MyDataArrayClient(pliIndex + 56).Trim & "") <> "" Then irowProject("DelayFSTriggerType") = Convert.ToDouble(MyDataArrayClient(pliIndex + 56))
         If (MyDataArrayClient(pliIndex + 57).Trim & "") <> "" Then irowProject("DelayFSTriggerValue") = Convert.ToDouble(MyDataArrayClient(pliIndex + 57))
-        If (MyDataArrayClient(pliIndex + 58).Trim & "") <> "" Then irowProject("MessageOnInvoice") = MyDataArrayClient(pliIndex + 58).Replace("'", "''")
+        If (MyDataArrayClient(pliIndex + 58).Trim & "") <> "" Then irowProject("MessageOnInvoice") = MyDataArrayClient(pliIndex + 58)
         If (MyDataArrayClient(pliIndex + 59).Trim & "") <> "" Then irowProject("UseProjectMemoOnInv") = MyDataArrayClient(pliIndex + 59).Trim.Replace("'", "")
         If (MyDataArrayClient(pliIndex + 60).Trim & "") <> "" Then irowProject("StopatCtrlHrs") = MyDataArrayClient(pliIndex + 60).Trim.Replace("'", "")
         If (MyDataArrayClient(pliIndex + 61).Trim & "") <> "" Then irowProject("StopatCtrlExp") = MyDataArrayClient(pliIndex + 61).Trim.Replace("'", "")
