@@ -34,11 +34,11 @@ Public Class ReceiveTests
         "INSERT INTO TermsTable VALUES ('T1','Net 30',30);",
         "INSERT INTO CurrencyMultiplier VALUES ('CU1','Canada');",
         "INSERT INTO Employee (EmployeeID, EmpFName, EmpLName, IsSub, Status) VALUES ('E2','Vic','Vendor',-1,'Active');",
-        "INSERT INTO Employee VALUES ('E1','Ms','Ann','B','Lee','1 Main','Apt 2','Active','Town','NY','10001','555-1','12','555-2','ann@x.example',40,90,1.5,0,-1,2,3,4,5,6,-1,0,-1,1,8,40,0,'QE','-1','Custom',8,60,120,'Co','Dept','Eng',1.2,'emp memo','2001-02-03 00:00:00','2005-06-07 00:00:00','http://e','eo1','eo2','Bob',1,2,3,4,'555-3','USA','E2');",
+        "INSERT INTO Employee VALUES ('E1','Ms','Ann','B','Lee','1 Main','Apt 2','Active','Town','NY','10001','555-1','12','555-2','ann@x.example',40,90,1.5,0,-1,2,3,4,5,6,-1,0,-1,1,8,40,0,'QE','-1','Custom',8,60,120,'Co','Dept','Eng',1.2,'emp''s memo','2001-02-03 00:00:00','2005-06-07 00:00:00','http://e','eo1','eo2','Bob',1,2,3,4,'555-3','USA','E2');",
         "INSERT INTO SecurityTable VALUES (1,'E1','abc|def');",
-        "INSERT INTO Client VALUES ('C1','Acme','F1','Mr','Doe','John','Q','555-4','7','555-5','Active','E1','2 Side','Fl 3','City','CA','USA','90001','555-6','555-7','c@x.example','555-8','http://c','2002-03-04 00:00:00',-1,0,'2008-01-02 00:00:00','QC','T1','CU1',5,6,0,'client memo','thanks',0,-1);",
+        "INSERT INTO Client VALUES ('C1','Acme','F1','Mr','Doe','John','Q','555-4','7','555-5','Active','E1','2 Side','Fl 3','City','CA','USA','90001','555-6','555-7','c@x.example','555-8','http://c','2002-03-04 00:00:00',-1,0,'2008-01-02 00:00:00','QC','T1','CU1',5,6,0,'client''s memo','thanks',0,-1);",
         "INSERT INTO ClientContact VALUES ('CC1','C1','Acme','Ms','Boss','Roe','Jane','R','555-9','555-10','555-11','555-12','3',-1,'3 Road','Unit 4','Ville','TX','73301','j@x.example','2008-02-03 00:00:00','QCC','contact memo');",
-        "INSERT INTO Activity VALUES ('A1','A1','S1','Design',-1,1,2,3,'QA',50,100,0,0.5,'act memo','I1','X1',1.5,'ao1','ao2','ao3');",
+        "INSERT INTO Activity VALUES ('A1','A1','S1','Design',-1,1,2,3,'QA',50,100,0,0.5,'act''s memo','I1','X1',1.5,'ao1','ao2','ao3');",
         "INSERT INTO Expense VALUES ('X1','X1','S2','Travel',10,15,-1,1,2,3,'QX',-1,0,'exp memo',1,'I2','X2','xo1','xo2','xo3');",
         "INSERT INTO FeeSchedule VALUES ('FS1','Standard','Active','QF');",
         "INSERT INTO FeeScheduleDetail VALUES ('a1b2c3d4-0000-0000-0000-000000000001','FS1','A1',110,1.5,'E1',1.1,'','',10,55,0.25,'QFD');",
@@ -47,7 +47,7 @@ Public Class ReceiveTests
         "INSERT INTO Budget VALUES ('B1','Main budget','FS1',100,'E1','Active','QB','EF1',0);",
         "INSERT INTO BudgetActivity VALUES ('a1b2c3d4-0000-0000-0000-000000000003','B1','E1','Design hours',100,10,'','','A1','QBA',25);",
         "INSERT INTO BudgetExpense VALUES ('a1b2c3d4-0000-0000-0000-000000000004','B1','X1','Trips',200,2,10,1,2,3,'','QBE','E1','',50);",
-        "INSERT INTO Project VALUES ('P1','','PC1','Ph1','Bridge','4 Way','Ste 5','Burg','WA','98001','C1','E1','Active','Fixed',1000,'2007-08-09 00:00:00',30,7,8,-1,0,-1,0,0,0,0,0,0,0,0,0,'FS1','QP','EF1','B1',0,0,0,40,'T1','CU1','proj memo',500,200,10,'USA','','po1','po2','po3','po4','po5','PO9','2009-01-31 00:00:00','Monthly',250,1,2,'on invoice',0,0,0,-1,0,1.5,0,0,-1,3,7,9,0,5,1000,0,0);",
+        "INSERT INTO Project VALUES ('P1','','PC1','Ph1','Bridge','4 Way','Ste 5','Burg','WA','98001','C1','E1','Active','Fixed',1000,'2007-08-09 00:00:00',30,7,8,-1,0,-1,0,0,0,0,0,0,0,0,0,'FS1','QP','EF1','B1',0,0,0,40,'T1','CU1','proj''s memo',500,200,10,'USA','','po1','po2','po3','po4','po5','PO9','2009-01-31 00:00:00','Monthly',250,1,2,'on invoice',0,0,0,-1,0,1.5,0,0,-1,3,7,9,0,5,1000,0,0);",
         "INSERT INTO ProjectControl VALUES ('a1b2c3d4-0000-0000-0000-000000000005','P1',2,'A1',-1);",
         "INSERT INTO EmployeeControl VALUES ('a1b2c3d4-0000-0000-0000-000000000006','E1',1,'P1',-1,'2008-05-06 00:00:00');",
         "INSERT INTO EmployeeProjectData VALUES ('L1','E1','P1','A1',12,0,0);",
@@ -258,7 +258,8 @@ Public Class ReceiveTests
 
     ''' <summary>
     ''' Two .ot files, together holding every section that the send-other-data job writes, are
-    ''' received into an empty database; every table's rows match.
+    ''' received into an empty database; every table's rows match, memos with an apostrophe
+    ''' included.
     ''' </summary>
     <Fact>
     Public Sub OtherDataRoundTrip()
