@@ -55,6 +55,24 @@ Public Class DatabaseTests
         Assert.Equal(-1, gf_checkversion2(current))
     End Sub
 
+    ' With a catalog open, a refused desktop file puts the catalog back, open and stored.
+    <Fact>
+    Public Sub StandardDatabaseRefusedWhileACatalogIsOpenKeepsTheCatalog()
+        MakeCatalog("etools_a_cur", "INSERT INTO Company (CoName) VALUES ('SQL Co');")
+        Dim chosen As String = MakeDatabase("INSERT INTO Company (CoName) VALUES ('New Co');")
+        StoreCatalog("etools_a_cur", "SQL")
+        Using d As New Dialogs()
+            d.OnModal = Sub(m As Form) WizardTests.ChooseFile(m, chosen)
+            gp_SelectDatabase("Access")
+            Assert.Equal({LICENCE}, d.Messages)
+        End Using
+        Assert.Equal("SQL", gf_GetfromReg(REG_DB, "DataProvider"))
+        Assert.Equal("SQL Co", gf_ExecuteQueryScalar("SELECT CoName FROM Company"))
+        Assert.Equal("SQL Co", gs_CoName)
+        cnGlobal.Close()
+        MariaDb("DROP DATABASE etools_a_cur;")
+    End Sub
+
     ' An error that is not a wrong password is reported once and ends CheckPassword's loop.
     <Fact>
     Public Sub PasswordCheckEndsOnAnErrorThatIsNotAPassword()
