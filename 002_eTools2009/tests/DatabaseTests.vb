@@ -138,6 +138,31 @@ Public Class DatabaseTests
         MariaDb("DROP DATABASE etools_a_ok; DROP DATABASE etools_a_nobqs; DROP DATABASE etools_a_old;")
     End Sub
 
+    ' Windows authentication needs no user ID, and a stale stored catalog name does not keep
+    ' the server's catalogs from being listed.
+    <Fact>
+    Public Sub EnterpriseCatalogsAreListedWithWindowsAuthenticationAndAStaleCatalogName()
+        MakeCatalog("etools_a_win")
+        OpenCurrent()
+        gp_WritetoReg(REG_DB, "UseWinAuth", "1")
+        gp_WritetoReg(REG_DB, "DataSource", "localhost")
+        gp_WritetoReg(REG_DB, "SQLsaID", "")
+        gp_WritetoReg(REG_DB, "InitialCatalog", "etools_a_gone")
+        Dim listed() As String = Nothing
+        Using d As New Dialogs(), f As New frmSSDB()
+            d.OnModal = Sub(m As Form)
+                            f.cmbDatabaseName.DroppedDown = True
+                            listed = f.cmbDatabaseName.Items.Cast(Of String)().ToArray()
+                            f.cmbDatabaseName.DroppedDown = False
+                            f.cmdCancel.PerformClick()
+                        End Sub
+            f.ShowDialog()
+            Assert.Empty(d.Messages)
+        End Using
+        Assert.Contains("etools_a_win", listed)
+        MariaDb("DROP DATABASE etools_a_win;")
+    End Sub
+
     ' A catalog of another version is refused and the dialog stays; Cancel then stores nothing.
     <Fact>
     Public Sub EnterpriseDatabaseOfAnotherVersionIsRefusedAndCancelKeepsTheSettings()
