@@ -176,6 +176,21 @@ Public Class SendOtherTests
         End Using
     End Sub
 
+    ' A multiplier that is not a number leaves the cost field empty; the fields after it keep
+    ' their places.
+    <Fact>
+    Public Sub ExpenseCodesWithAMultiplierThatIsNotANumber()
+        Using d As New Dialogs(DialogResult.OK)
+            Dim f = OpenSendOther("mnuSendExpenseCodes")
+            f.OptExpenseB.Checked = True
+            f.txtCurMulExp.Text = "x"
+            f.cmdRefresh.PerformClick()
+            Dim e = Fields(SaveFile(f, d), "E")
+            Assert.Equal(20, e.Length)
+            Assert.Equal({"X1", "", "-1"}, {e(0), e(4), e(6)})
+        End Using
+    End Sub
+
     <Fact>
     Public Sub ActivityCodesAndExpenseGroups()
         Using d As New Dialogs(DialogResult.OK)
