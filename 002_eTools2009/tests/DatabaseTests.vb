@@ -164,6 +164,7 @@ Public Class DatabaseTests
     End Sub
 
     ' A catalog of another version is refused and the dialog stays; Cancel then stores nothing.
+    ' Stored, it is refused at start-up.
     <Fact>
     Public Sub EnterpriseDatabaseOfAnotherVersionIsRefusedAndCancelKeepsTheSettings()
         MakeCatalog("etools_a_v9", "UPDATE Miscellaneous SET VersionNum = '9.00';")
@@ -193,6 +194,9 @@ Public Class DatabaseTests
         Assert.Equal("kept", gf_GetfromReg(REG_DB, "SQLsaPwd"))
         Assert.Equal("kept", gf_GetfromReg(REG_DB, "InitialCatalog"))
         Assert.Equal("JET", gf_GetfromReg(REG_DB, "DataProvider"))
+        StoreCatalog("etools_a_v9", "SQL")
+        Assert.False(gb_fileOK)
+        cnGlobal.Close()
         MariaDb("DROP DATABASE etools_a_v9;")
     End Sub
 
