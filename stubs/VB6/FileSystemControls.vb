@@ -43,8 +43,10 @@ Namespace Global.Microsoft.VisualBasic.Compatibility.VB6
             End Set
         End Property
 
-        ' Lists the folder's files again (names only, without hidden files), as VB6 does.
-        Public Overrides Sub Refresh()
+        ' Lists the folder's files again (names only, without hidden files), as VB6 does. It
+        ' shadows Control.Refresh, which Mono itself calls when a message box disables the form;
+        ' listing the files then would clear the selection.
+        Public Shadows Sub Refresh()
             Dim masks() As String = mPattern.ToLowerInvariant().Split(";"c)
             Dim names As New ArrayList
             If IO.Directory.Exists(mPath) Then
