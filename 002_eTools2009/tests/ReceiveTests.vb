@@ -281,6 +281,7 @@ Public Class ReceiveTests
         Assert.Equal(Rows(db1, "EmployeeControl", "EmployeeControlID, EmployeeID, ControlType, ControlID, Billable"), Rows(db2, "EmployeeControl", "EmployeeControlID, EmployeeID, ControlType, ControlID, Billable"))
         Assert.Equal(Rows(db1, "EmployeeGroupDetail", "EGDetailID, EmployeeID, EGID"), Rows(db2, "EmployeeGroupDetail", "EGDetailID, EmployeeID, EGID"))
         Assert.Equal(2, msgs.Where(Function(m) m = "Other Data Transferred As Per Data Receive Rules!").Count())
+        Assert.DoesNotContain(msgs, Function(m) m.StartsWith("The receive process is stopped!"))
         Assert.Empty(Directory.GetFiles(sFolder))
     End Sub
 
