@@ -277,6 +277,8 @@ ErrHnd:
         MsgBox("Error number " & Err.Number & " Occurred in sending Employee Group Information. ", MsgBoxStyle.OkOnly, "Error")
         fb_DataOK = False
         On Error Resume Next
+        If rs IsNot Nothing Then rs.Close()
+        If rsCmd IsNot Nothing Then rsCmd.Dispose()
     End Sub 'fp_SendEmpOrVenGrp()
 	
 End Module

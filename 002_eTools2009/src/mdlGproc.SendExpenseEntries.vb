@@ -413,6 +413,7 @@ Partial Module mdlGproc
         Catch ex2 As Exception
             Exit Sub
         Finally
+            If rdJobs IsNot Nothing Then rdJobs.Close()
             frmProg.Close()
             frmNavigator.DefInstance.Visible = True
         End Try

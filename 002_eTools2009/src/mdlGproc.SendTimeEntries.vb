@@ -420,6 +420,7 @@ Partial Module mdlGproc
             Finally
                 ' Finally runs on every exit, including the early ones, so the navigator is always
                 ' shown again.
+                If rdr IsNot Nothing Then rdr.Close()
                 frmStatus.Close()
                 frmNavigator.DefInstance.Visible = True
 
