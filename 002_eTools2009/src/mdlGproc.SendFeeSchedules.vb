@@ -28,7 +28,7 @@ Partial Module mdlGproc
     ''' way out, or False when packing stops on an error other than 94.
     ''' </summary>
     Public Sub fp_sendFeeSchedule(ByRef objProg As frmSendReceive)
-        Dim adoOpenRs As OleDbDataReader = Nothing
+        Dim adoRs As OleDbDataReader = Nothing
         On Error GoTo Proc_Error
 
         If frmMainUpdate.DefInstance.ChkProject.CheckState = CheckState.Checked Then
@@ -47,11 +47,9 @@ Partial Module mdlGproc
         Else
             If rsFSPRcount > 0 Then
                 Dim adoCmd As OleDbCommand
-                Dim adoRs As OleDbDataReader
                 iCount = 0
                 adoCmd = New OleDbCommand(sSQLFSID, cnGlobal)
                 adoRs = adoCmd.ExecuteReader
-                adoOpenRs = adoRs
                 MyDataFeeSchedule = ""
                 ' Every field and the closing tag are preceded by a tab, and rows have no
                 ' separator of their own. For one row 7, Std, A, Q9 the block is
@@ -89,11 +87,9 @@ Proc_SkipFeeSchedule:
         Else
             If rsFSDCount > 0 Then
                 Dim adoCmd As OleDbCommand
-                Dim adoRs As OleDbDataReader
                 iCount = 0
                 adoCmd = New OleDbCommand(sSQLFSD, cnGlobal)
                 adoRs = adoCmd.ExecuteReader
-                adoOpenRs = adoRs
                 MyDataFeeSchDetail = ""
                 ' Each detail row is 14 fields, ending with the employee group type appended
                 ' below.
@@ -183,7 +179,7 @@ Proc_Error:
         End If
 1000:
         On Error Resume Next
-        If Not adoOpenRs Is Nothing Then adoOpenRs.Close()
+        If Not adoRs Is Nothing Then adoRs.Close()
 
         Exit Sub
     End Sub
@@ -195,7 +191,7 @@ Proc_Error:
     ''' </summary>
     Public Sub fp_SendExpFeeSchedule(ByRef objProg As frmSendReceive)
 
-        Dim adoOpenRs As OleDbDataReader = Nothing
+        Dim adoRs As OleDbDataReader = Nothing
         On Error GoTo Proc_Error
         If frmMainUpdate.DefInstance.ChkProject.CheckState = CheckState.Checked Then
             GoTo Proc_SkipFeeSchedule
@@ -211,11 +207,9 @@ Proc_Error:
         Else
             If rsEFSPRcount > 0 Then
                 Dim adoCmd As OleDbCommand
-                Dim adoRs As OleDbDataReader
                 iCount = 0
                 adoCmd = New OleDbCommand(sSqlEFSID, cnGlobal)
                 adoRs = adoCmd.ExecuteReader
-                adoOpenRs = adoRs
                 MyDataEFeeSchedule = ""
                 MyDataEFeeSchedule = MyDataEFeeSchedule & "<EF>"
                 Do While adoRs.Read
@@ -249,11 +243,9 @@ Proc_SkipFeeSchedule:
         Else
             If rsEFSDCount > 0 Then
                 Dim adoCmd As OleDbCommand
-                Dim adoRs As OleDbDataReader
                 iCount = 0
                 adoCmd = New OleDbCommand(sSqlEFSD, cnGlobal)
                 adoRs = adoCmd.ExecuteReader
-                adoOpenRs = adoRs
                 MyDataEFeeSchDetail = ""
                 MyDataEFeeSchDetail = MyDataEFeeSchDetail & "<EFD>"
                 Do While adoRs.Read
@@ -336,7 +328,7 @@ Proc_Error:
         End If
 1000:
         On Error Resume Next
-        If Not adoOpenRs Is Nothing Then adoOpenRs.Close()
+        If Not adoRs Is Nothing Then adoRs.Close()
 
         Exit Sub
     End Sub
