@@ -9,7 +9,6 @@ Module DeclareRegistry
             ' Creates the key path under the current user if absent, else opens it writable.
             mRegKey = Microsoft.Win32.Registry.CurrentUser.CreateSubKey(BufferString)
             mRegKey.SetValue(TheKey, TheKeyValue)
-            mRegKey.Close()
         Catch ex As Exception
             ' Don't handle exception when write to registry fail
         Finally
