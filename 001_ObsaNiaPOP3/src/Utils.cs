@@ -50,7 +50,7 @@ namespace ObsaNia.POP3
 					try
 					{
 						tmp = System.Text.Encoding.Default.GetBytes(data);
-						return new string(System.Text.Encoding.GetEncoding(charset).GetChars(tmp));
+						return new string(System.Text.Encoding.Default.GetChars(tmp));
 					}
 					catch
 					{

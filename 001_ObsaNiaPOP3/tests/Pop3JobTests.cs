@@ -191,6 +191,8 @@ namespace ObsaNia.POP3.Tests
 				Assert.Equal("été", parsed.Subject);
 				Assert.Equal("Time entries -ET", EmailMessage.Parse("Subject: =?utf-8?q?Time_entries?= -ET\r\n\r\nplain\r\n").Subject);
 				Assert.Equal("x@example.com", parsed.GetCustomHeader("From"));
+				// 8bit text without a charset keeps its body
+				Assert.Equal("Café at nine.", EmailMessage.Parse("Content-Transfer-Encoding: 8bit\r\n\r\nCafé at nine.\r\n.\r\n").Body);
 			}
 		}
 
