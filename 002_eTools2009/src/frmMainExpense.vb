@@ -877,7 +877,7 @@ Partial Public Class frmMainExpense
             End If
 
         Catch ex As Exception
-
+            gp_ExceptionHandler(ex)
 
         Finally
             System.Windows.Forms.Cursor.Current = Cursors.Default

@@ -65,6 +65,7 @@ Partial Public Class frmMainUpdate
 		End If
 		
 	Catch excep As Exception 
+		gp_ExceptionHandler(excep)
 	Finally
 		System.Windows.Forms.Cursor.Current = Cursors.Default
 		' Finally runs on every path, including the Exit Sub returns above and any exception, so

@@ -998,7 +998,7 @@ Public Class frmMaintime
          End If
 
         Catch excep As Exception
-
+            gp_ExceptionHandler(excep)
         Finally
             Cursor.Current = Cursors.Default
 

@@ -373,8 +373,8 @@ Partial Module mdlGproc
 
 
                 ' The implicit conversion to Boolean accepts only "True" or "False"; any other
-                ' stored value, including an empty one, throws.
-                sSetting = gf_GetRegSetting("ET100", "frmEmailSettings", "UseSSL", "")
+                ' stored value throws. A setting never stored reads as "False".
+                sSetting = gf_GetRegSetting("ET100", "frmEmailSettings", "UseSSL", "False")
                 objSMTP.EnableSsl = sSetting
 
                 Try
@@ -411,6 +411,7 @@ Partial Module mdlGproc
             Exit Sub
 
         Catch ex2 As Exception
+            gp_ExceptionHandler(ex2)
             Exit Sub
         Finally
             If rdJobs IsNot Nothing Then rdJobs.Close()

@@ -407,7 +407,7 @@ Partial Module mdlGproc
                             smtpMail.UseDefaultCredentials = True
                     End Select
                 End If
-                smtpMail.EnableSsl = CBool(gf_GetRegSetting("ET100", "frmEmailSettings", "UseSSL", ""))
+                smtpMail.EnableSsl = CBool(gf_GetRegSetting("ET100", "frmEmailSettings", "UseSSL", "False"))
                 sSetting = gf_GetRegSetting(gs_BQKey, "frmEmailSettings", "SMTPServer", "")
                 If sSetting <> "" Then smtpMail.Host = sSetting.Trim
                 Try

@@ -378,7 +378,7 @@ Partial Module mdlGproc
                             End If
                         End If
 
-                        strSetting = gf_GetRegSetting("ET100", "frmEmailSettings", "UseSSL", "")
+                        strSetting = gf_GetRegSetting("ET100", "frmEmailSettings", "UseSSL", "False")
                         smtpMail.EnableSsl = CBool(strSetting)
 
                         ' The host is assigned again outside the Authenticate branch, so the
@@ -417,6 +417,7 @@ Partial Module mdlGproc
                     End If
                 End If
             Catch ex As Exception
+                gp_ExceptionHandler(ex)
             Finally
                 ' Finally runs on every exit, including the early ones, so the navigator is always
                 ' shown again.
