@@ -198,7 +198,7 @@ Partial Public Class FrmStartUp
             cn = Nothing
 
             If BQVersion <> "10.00" Then
-                MessageBox.Show("Database indicates version number: " & BQVersion.Trim & vbCrLf & _
+                MessageBox.Show("Database indicates version number: " & Trim(BQVersion) & vbCrLf & _
                         "You need to convert your Database file to Ver 10.0. Please contact your Software vendor.", "Incorrect Version", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                 Return False
             End If

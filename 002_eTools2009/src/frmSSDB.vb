@@ -306,7 +306,7 @@ skipDBName:
             successCnn = Nothing
 
             If dbVersion <> "10.00" Then
-                MsgBox("Database indicates version number: " & dbVersion.Trim & Chr(13) & Chr(10) & _
+                MsgBox("Database indicates version number: " & Trim(dbVersion) & Chr(13) & Chr(10) & _
                        "You need to convert your Database file to Ver 10.0. Please contact your Software vendor", MsgBoxStyle.Exclamation, "Unknown Version")
                 Return False
             End If

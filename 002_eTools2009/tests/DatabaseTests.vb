@@ -168,6 +168,7 @@ Public Class DatabaseTests
     <Fact>
     Public Sub EnterpriseDatabaseOfAnotherVersionIsRefusedAndCancelKeepsTheSettings()
         MakeCatalog("etools_a_v9", "UPDATE Miscellaneous SET VersionNum = '9.00';")
+        MakeCatalog("etools_a_nover", "DELETE FROM Miscellaneous;")
         OpenCurrent()
         gp_WritetoReg(REG_DB, "SQLsaPwd", "kept")
         gp_WritetoReg(REG_DB, "InitialCatalog", "kept")
@@ -180,15 +181,19 @@ Public Class DatabaseTests
                             f.cmbServerName.Text = "localhost"
                             f.txtUserID.Text = "root"
                             f.cmbDatabaseName.Text = "etools_a_v9"
-                            ' After this tick, so that the message box it shows gets answered.
+                            ' After this tick, so that the message boxes it shows get answered.
                             f.BeginInvoke(Sub()
                                               f.cmdOK.PerformClick()
                                               stayed = f.Visible
+                                              f.cmbDatabaseName.Text = "etools_a_nover"
+                                              f.cmdOK.PerformClick()
                                               f.cmdCancel.PerformClick()
                                           End Sub)
                         End Sub
             gp_SelectDatabase("SQL")
-            Assert.StartsWith("Database indicates version number: 9.00", d.Messages.Last())
+            Assert.StartsWith("Database indicates version number: 9.00", d.Messages(d.Messages.Count - 2))
+            ' A catalog without a version is refused with the same message.
+            Assert.StartsWith("Database indicates version number: " & vbCrLf, d.Messages.Last())
         End Using
         Assert.True(stayed)
         Assert.Equal("kept", gf_GetfromReg(REG_DB, "SQLsaPwd"))
@@ -197,7 +202,7 @@ Public Class DatabaseTests
         StoreCatalog("etools_a_v9", "SQL")
         Assert.False(gb_fileOK)
         cnGlobal.Close()
-        MariaDb("DROP DATABASE etools_a_v9;")
+        MariaDb("DROP DATABASE etools_a_v9; DROP DATABASE etools_a_nover;")
     End Sub
 
     ' The start-up reads and Refresh's count of unsent time entries in a date range, on
