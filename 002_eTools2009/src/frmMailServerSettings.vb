@@ -57,9 +57,8 @@ Public Class frmMailServerSettings
         s_RegValue = txtSMTPUserName.Text
         Call gf_SaveRegSetting(gs_BQKey, Me.Name, "txtSMTPUserName", s_RegValue)
 
-        ' The SMTP password is saved as typed, and the load handler reads it back without
-        ' decryption.
-        s_RegValue = txtSMTPPassword.Text
+        ' The SMTP password is stored through DoEncrypt as well, and read back through DoDecrypt.
+        s_RegValue = DoEncrypt(txtSMTPPassword.Text)
         Call gf_SaveRegSetting(gs_BQKey, Me.Name, "txtSMTPPassword", s_RegValue)
 
         s_RegValue = txtSMTPServerPort.Text
@@ -132,7 +131,7 @@ Public Class frmMailServerSettings
 
             s_RegValue = gf_GetRegSetting(gs_BQKey, Me.Name, "txtSMTPPassword", "")
             If s_RegValue <> "" Then
-                txtSMTPPassword.Text = s_RegValue
+                txtSMTPPassword.Text = DoDecrypt(s_RegValue)
             End If
 
             s_RegValue = gf_GetRegSetting(gs_BQKey, Me.Name, "txtSMTPServerPort", "")

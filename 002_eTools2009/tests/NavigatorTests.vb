@@ -199,6 +199,17 @@ Public Class NavigatorTests
             Assert.Equal("True localhost 2525 me@test.example True me secret 1110", readBack)
             Assert.NotEqual("secret", gf_GetRegSetting("ET100", "frmEmailSettings", "UserPassword"))
             nav.Dispose()
+            ' The older settings form keeps its SMTP password encrypted too, and reads it back.
+            Using m As New frmMailServerSettings()
+                m.Show()
+                m.txtSMTPPassword.Text = "secret"
+                m.cmdApplyEmailSet.PerformClick()
+            End Using
+            Assert.NotEqual("secret", gf_GetRegSetting("ET100", "frmMailServerSettings", "txtSMTPPassword"))
+            Using m As New frmMailServerSettings()
+                m.Show()
+                Assert.Equal("secret", m.txtSMTPPassword.Text)
+            End Using
         End Using
     End Sub
 
