@@ -113,9 +113,11 @@ Partial Public Class FrmStartUp
                     ' if the application exits first.
                     mt.IsBackground = True
                     mt.Priority = ThreadPriority.Highest
-                    ' SendDataFile reads the path from strBQFile, so the field has to be set
-                    ' before Start; the thread cannot take it as an argument from this call.
+                    ' SendDataFile reads the path and the addresses from these fields, so they
+                    ' are set before Start; the form closes while the thread runs.
                     strBQFile = txtBQFile.Text.Trim
+                    strDBEmailTo = txtDBEmailTo.Text.Trim
+                    strSendFrom = txtSendFrom.Text.Trim
                     mt.Start()
                 Catch ex As Exception
 
@@ -220,7 +222,7 @@ Partial Public Class FrmStartUp
             Dim mailFrom As String
             Dim settingValue As String
             subj = "BillQuick Database Sent By eTools"
-            eMailCC = txtDBEmailTo.Text.Trim
+            eMailCC = strDBEmailTo
             eMailCC = eMailCC.Replace(";", ",")
             eMailTo1 = Split(eMailCC, ",")
             myBody = "The following file was sent by BillQuick eTools" & vbCrLf & "Database of BillQuick." & vbCrLf
@@ -236,7 +238,7 @@ Partial Public Class FrmStartUp
             attach = New Attachment(tempFile)
             smtpMail = New SmtpClient
             credential = New NetworkCredential
-            mailFrom = txtSendFrom.Text.Trim
+            mailFrom = strSendFrom
 
             With myMail
                 .From = New MailAddress(mailFrom)

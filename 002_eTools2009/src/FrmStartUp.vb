@@ -75,6 +75,7 @@ Partial Public Class FrmStartUp
     Friend WithEvents lblBQ As System.Windows.Forms.LinkLabel
 
     Private strBQFile As String
+    Private strDBEmailTo, strSendFrom As String
 
 
     'Required by the Windows Form Designer
