@@ -415,6 +415,7 @@ Partial Module mdlGproc
             Exit Sub
         Finally
             If rdJobs IsNot Nothing Then rdJobs.Close()
+            If f IsNot Nothing Then f.Close()
             frmProg.Close()
             frmNavigator.DefInstance.Visible = True
         End Try

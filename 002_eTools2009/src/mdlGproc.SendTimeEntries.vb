@@ -6,11 +6,7 @@ Imports System.Net
 
 Partial Module mdlGproc
     Public gs_sSQLTE As String
-	''' <summary>
-	''' Short holds values only up to 32767. Past that the increment overflows, and the outer Catch
-	''' ends the export.
-	''' </summary>
-	Public iCount As Short
+	Public iCount As Integer
 	
 		Public Sub gp_CreateTE(ByVal frmForm As System.Windows.Forms.Form)
 			
@@ -422,6 +418,7 @@ Partial Module mdlGproc
                 ' Finally runs on every exit, including the early ones, so the navigator is always
                 ' shown again.
                 If rdr IsNot Nothing Then rdr.Close()
+                If Output IsNot Nothing Then Output.Close()
                 frmStatus.Close()
                 frmNavigator.DefInstance.Visible = True
 
