@@ -718,9 +718,8 @@ Partial Friend Module mdlGproc
 
                 Case "Projctn"
 
-                    ' Entered when either filter is set. If only sSQLAI is set, sSQLPC has no
-                    ' WHERE and rsPCCount becomes the row count of the whole ProjectControl table.
-                    ' The same holds the other way round for rsAICount.
+                    ' Entered when either filter is set. A filter left empty counts 0, as its
+                    ' block is not sent.
                     If (sSQLPC = "") And sSQLAI = "" Then
                         rsPCCount = 0
                     Else
@@ -736,7 +735,7 @@ Partial Friend Module mdlGproc
                             cmdCount = New System.Data.OleDb.OleDbCommand(str_SQL, cnGlobal)
                         End If
 
-                        rsPCCount = CInt(cmdCount.ExecuteScalar)
+                        rsPCCount = If(sSQLPC = "", 0, CInt(cmdCount.ExecuteScalar))
                         cmdCount = Nothing
 
                         str_SQL = "Select Count(*) from EmployeeProjectData"
@@ -750,7 +749,7 @@ Partial Friend Module mdlGproc
                             cmdCount = New System.Data.OleDb.OleDbCommand(str_SQL, cnGlobal)
                         End If
 
-                        rsAICount = CInt(cmdCount.ExecuteScalar)
+                        rsAICount = If(sSQLAI = "", 0, CInt(cmdCount.ExecuteScalar))
                         cmdCount = Nothing
 
                         If (rsPCCount > 0 Or rsAICount > 0) Then
@@ -771,8 +770,7 @@ Partial Friend Module mdlGproc
 
                 Case "EmpCtn"
 
-                    ' Same rule as the project controls: when one filter is empty, its table is
-                    ' counted in full.
+                    ' Same rule as the project controls.
                     If (sSQLEC = "") And (sSQlEcAI = "") Then
                         rsEmpCntlCount = 0
                     Else
@@ -788,7 +786,7 @@ Partial Friend Module mdlGproc
                             cmdCount = New System.Data.OleDb.OleDbCommand(str_SQL, cnGlobal)
                         End If
 
-                        rsEmpCntlCount = CInt(cmdCount.ExecuteScalar)
+                        rsEmpCntlCount = If(sSQLEC = "", 0, CInt(cmdCount.ExecuteScalar))
                         cmdCount = Nothing
 
                         str_SQL = "Select  Count(*) from EmployeeProjectData"
@@ -803,7 +801,7 @@ Partial Friend Module mdlGproc
                             cmdCount = New System.Data.OleDb.OleDbCommand(str_SQL, cnGlobal)
                         End If
 
-                        rsEmpAICount = CInt(cmdCount.ExecuteScalar)
+                        rsEmpAICount = If(sSQlEcAI = "", 0, CInt(cmdCount.ExecuteScalar))
                         cmdCount = Nothing
 
                         ' Comparison binds tighter than Or, so this reads rsEmpAICount Or

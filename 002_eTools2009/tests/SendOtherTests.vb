@@ -250,6 +250,13 @@ Public Class SendOtherTests
             Dim f = OpenSendOther("mnuSendProjectCtrl")
             Pick(f.cmbProjctn1, "P1")
             Pick(f.cmbProjctn2, "P1")
+            f.ChkPCExp.Checked = True
+            f.chkAllocateItems.Checked = False
+            f.cmdRefresh.PerformClick()
+            Assert.Equal(" Selected Records = 0", f.lblProjctn.Text)
+            Assert.False(f.cmdSend.Enabled)
+            f.ChkPCExp.Checked = False
+            f.chkAllocateItems.Checked = True
             f.ChkPCAct.Checked = True
             f.cmdRefresh.PerformClick()
             Assert.Equal(" Selected Records = 1", f.lblProjctn.Text)
