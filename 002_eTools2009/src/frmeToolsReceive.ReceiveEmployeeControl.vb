@@ -368,7 +368,7 @@ Partial Public Class frmeToolsReceive
 
                                 If MyEmployeeList.Count > 0 Then
                                     If MyEmployeeList.Item(i_ECNoItem) = False Then
-
+                                        Times = MsgBoxResult.No
                                     Else
                                         Times = MsgBoxResult.Yes
 
@@ -383,8 +383,7 @@ Partial Public Class frmeToolsReceive
 
                             End If
 
-                            ' Times is the only gate for adding a row. It keeps whatever value was
-                            ' last set.
+                            ' Times is the only gate for adding a row.
                             If (Times = MsgBoxResult.Yes) Then    'Appends Employee Control   NO promt
 
                                 drowEC = dsEmployeeCtn.Tables("EmpCtn").NewRow

@@ -250,7 +250,7 @@ Partial Public Class frmeToolsReceive
                         strCmd.Parameters.AddWithValue("@EmployeeID", sEmployeeID.Trim)
                         strCmd.ExecuteNonQuery()
                         Catch ex As Exception
-
+                            Throw
                         End Try
                     End If
                 Else 'Else to look for dup

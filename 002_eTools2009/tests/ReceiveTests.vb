@@ -329,6 +329,21 @@ Public Class ReceiveTests
     End Sub
 
     ''' <summary>
+    ''' Employee control, Ask: E1's controls are overwritten (Yes), E2's are kept (No), and E2's
+    ''' received control that the database lacks is not added either.
+    ''' </summary>
+    <Fact>
+    Public Sub EmployeeControlAskKeepsTheControlsOfADeclinedEmployee()
+        Dim db As String = UseDatabase(OtherRows.Concat({"INSERT INTO EmployeeControl VALUES ('a1b2c3d4-0000-0000-0000-00000000000a','E2',1,'P1',-1,NULL);"}).ToArray())
+        Dim sFolder As String = Path.GetDirectoryName(SendOther("M"))
+        Sqlite(db, "UPDATE EmployeeControl SET EmployeeControlID='a1b2c3d4-0000-0000-0000-00000000000b', ControlType=2, ControlID='A1' WHERE EmployeeID='E2';")
+        Dim msgs As List(Of String) = Receive(sFolder, Sub(f) Check(f, "OptECAsk"), DialogResult.Yes, DialogResult.No)
+        Assert.StartsWith(" Do you want to overwrite EmployeeControl of the Employee :E2", msgs(1))
+        Assert.Equal("a1b2c3d4-0000-0000-0000-000000000006|E1|P1" & vbLf & "a1b2c3d4-0000-0000-0000-00000000000b|E2|A1" & vbLf,
+                     Rows(db, "EmployeeControl", "EmployeeControlID, EmployeeID, ControlID"))
+    End Sub
+
+    ''' <summary>
     ''' Project control and its allocate items name a project, employee and activity that the
     ''' database lacks: each is asked about; No receives nothing, Yes adds them and the rows.
     ''' </summary>
