@@ -182,6 +182,13 @@ NextMail:                       If CBool(gf_GetRegSetting(gs_BQKey, "frmeToolsRe
                                     intAttach += 1
                                 End If
                             Catch ex As Exception
+                                ' An attachment not saved unmarks its message, so that the next download
+                                ' fetches it again.
+                                For Each drRead As DataRow In oReadMails.Tables("ReadMails").Select("MessageId = '" & Replace(objEmail.GetCustomHeader("Message-ID"), "'", "''") & "'")
+                                    drRead.Delete()
+                                Next
+                                oReadMails.WriteXml(Application.StartupPath & "\ReadMails.xml", XmlWriteMode.DiffGram)
+                                gp_ExceptionHandler(ex)
                             End Try
 
                         End If
@@ -381,6 +388,8 @@ Form_Error:
         Dim pdrEmployee As DataRow
         If pOperation.ToUpper = "ADD" Then
             pdrEmployee = pdsEmployee.Tables("Employee").NewRow
+        Else
+            pdrEmployee = pdsEmployee.Tables("Employee").Select("EmployeeID='" & plsEmployeeID.Trim.Replace("'", "''") & "'")(0)
         End If
 
         With pdrEmployee
@@ -437,6 +446,8 @@ Form_Error:
         Dim pdrClient As DataRow
         If pOperation.ToUpper = "ADD" Then
             pdrClient = pdsClient.Tables("Client2").NewRow
+        Else
+            pdrClient = pdsClient.Tables("Client2").Select("ClientID='" & plsClientID.Trim.Replace("'", "''") & "'")(0)
         End If
         With pdrClient
             'populate the datarow with valid data

@@ -146,6 +146,22 @@ Public Class DownloadTests
     End Sub
 
     <Fact>
+    Public Sub AnAttachmentNotSavedIsShownAndLeftToFetchAgain()
+        Licensed(True)
+        Setting("GENERAL", "FOLDER_LOC", Path.Combine(folder, "gone"))
+        Serve(Mail("m2", "Time Entries -ET", "week.te", "eTime data"))
+
+        Using d As New Dialogs(DialogResult.OK, DialogResult.No)
+            ReceiveData("Download")
+            Assert.StartsWith("eTools has detected an error", d.Messages(0))
+        End Using
+
+        Assert.DoesNotContain("<m2@example.com>", File.ReadAllText(readMailsFile))
+        Assert.Empty(commands.FindAll(Function(c) c.StartsWith("DELE")))
+        If frmeToolsReceive.DefInstance.Visible Then frmeToolsReceive.DefInstance.cmdClose.PerformClick()
+    End Sub
+
+    <Fact>
     Public Sub PlaceholderKeyIsRefusedAndNothingIsSaved()
         Licensed(False)
         Serve(Mail("m2", "Time Entries -ET", "week.te", "eTime data"))
