@@ -433,9 +433,8 @@ ExitProc:
 
         cm = New OleDbCommand
 
-        gp_cnGlobal(True, ls_ConnectString)
-
 LOGIN:
+        gp_cnGlobal(True, ls_ConnectString)
 
         With cm
             .Connection = cnGlobal

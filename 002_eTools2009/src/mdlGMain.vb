@@ -970,7 +970,7 @@ Exit_Here:
 
                 stw.Close()
                 gf_SaveRegSetting(gs_BQKey, "GENERAL", "PWD", saveStr)
-                ConnectString = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & gs_TempDBDir & ";Jet OLEDB:Database Password=" & retstring
+                ConnectString = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & filetocheck & ";Jet OLEDB:Database Password=" & retstring
             Else
                 gp_ExceptionHandler(ex, False, "BillQuick eTools 2008", True)
                 Return True
